@@ -1,4 +1,4 @@
-Imports GARDENOR.Library
+Imports GTS.Library
 Imports System.Data.SqlClient
 
 

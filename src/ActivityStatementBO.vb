@@ -635,7 +635,7 @@ Public Class ActivityStatementBO
     ''' <summary>
     ''' Sized from AllFieldsListField.Count (24) and filled in the shared constructor.
     ''' </summary>
-    Private Shared FieldDbTypesField As System.Collections.Generic.Dictionary(Of String, Data.DbType) = _
+    Private Shared FieldDbTypesField As System.Collections.Generic.Dictionary(Of String, System.Data.DbType) = _
        New Dictionary(Of String, DbType)(AllFieldsListField.Count)
     Public Overrides ReadOnly Property FieldDbTypes() As System.Collections.Generic.Dictionary(Of String, System.Data.DbType)
         Get

@@ -83,6 +83,16 @@ Public MustInherit Class BusinessSettings
             Return _taxyear
         End Get
     End Property
+    ''' <summary>
+    ''' The condition that limits transactions to the saved period selection (SelectionBO), for
+    ''' appending to a transaction query: it starts with a space and its own joining keyword.
+    ''' </summary>
+    Public Shared ReadOnly Property TransactionSelectionClause() As String
+        Get
+            Return " AND TransactionDate BETWEEN (SELECT PeriodStart FROM dbo.[" & SelectionBO.TABLE_NAME & "] WHERE ID = 1)" _
+                & " AND (SELECT PeriodEnd FROM dbo.[" & SelectionBO.TABLE_NAME & "] WHERE ID = 1)"
+        End Get
+    End Property
     Public Shared ReadOnly Property DefPeriodQtr() As Short
         Get
             Return 1

@@ -6,7 +6,7 @@ Imports MicroFour.StrataFrame.Business
 Imports MicroFour.StrataFrame.Resources
 Imports MicroFour.StrataFrame.UI.Windows.Forms
 Imports FenlaBex.Base
-Imports GARDENOR.Library
+Imports GTS.Library
 ''' <summary>
 ''' TaxYear
 ''' </summary>

@@ -215,7 +215,7 @@ Partial Public Class TransactionBO
 
     Public Overrides ReadOnly Property PrimaryKeyFields() As String()
         Get
-            Return mstrPrimaryKeys
+            Return _PrimaryKeyFields
         End Get
     End Property
 
@@ -317,31 +317,31 @@ Partial Public Class TransactionBO
 
     Public Overrides ReadOnly Property AllFieldsList() As List(Of String)
         Get
-            Return mAllFields
+            Return _BusinessFieldNames
         End Get
     End Property
 
     Public Overrides ReadOnly Property FieldDbTypes() As Dictionary(Of String, DbType)
         Get
-            Return mFieldDBTypes
+            Return _fieldDbTypes
         End Get
     End Property
 
     Public Overrides ReadOnly Property FieldEnums() As BusinessLayerFieldEnumDictionary
         Get
-            Return mFieldEnums
+            Return _fieldEnums
         End Get
     End Property
 
     Public Overrides ReadOnly Property FieldLengths() As Dictionary(Of String, Integer)
         Get
-            Return mFieldLengths
+            Return _fieldLengths
         End Get
     End Property
 
     Public Overrides ReadOnly Property FieldNativeDbTypes() As Dictionary(Of String, Integer)
         Get
-            Return mFieldNativeDBTypes
+            Return _FieldNativeDbTypes
         End Get
     End Property
 

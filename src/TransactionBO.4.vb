@@ -62,7 +62,7 @@ Partial Public Class TransactionBO
 			If changed Then
 				' The event is raised after the row holds the new value, so handlers read the
 				' updated field.
-				OnBusinessFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.TransactionDesc))
+				RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.TransactionDesc))
 			End If
 
 		End Set
@@ -104,7 +104,7 @@ Partial Public Class TransactionBO
 			End If
 
 			If changed Then
-				OnBusinessFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.Ref))
+				RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.Ref))
 			End If
 
 		End Set
@@ -146,7 +146,7 @@ Partial Public Class TransactionBO
 			End If
 
 			If changed Then
-				OnBusinessFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.InvoiceNumber))
+				RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.InvoiceNumber))
 			End If
 
 		End Set
@@ -191,7 +191,7 @@ Partial Public Class TransactionBO
 			End If
 
 			If changed Then
-				OnBusinessFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.InvoiceDate))
+				RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.InvoiceDate))
 			End If
 
 		End Set
@@ -234,7 +234,7 @@ Partial Public Class TransactionBO
 			End If
 
 			If changed Then
-				OnBusinessFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.CustomerID))
+				RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.CustomerID))
 			End If
 
 		End Set
@@ -276,7 +276,7 @@ Partial Public Class TransactionBO
 			End If
 
 			If changed Then
-				OnBusinessFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.CustomerName))
+				RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.CustomerName))
 			End If
 
 		End Set
@@ -318,7 +318,7 @@ Partial Public Class TransactionBO
 			End If
 
 			If changed Then
-				OnBusinessFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.ContactName))
+				RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.ContactName))
 			End If
 
 		End Set
@@ -360,7 +360,7 @@ Partial Public Class TransactionBO
 			End If
 
 			If changed Then
-				OnBusinessFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.ContactTitle))
+				RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.ContactTitle))
 			End If
 
 		End Set
@@ -402,7 +402,7 @@ Partial Public Class TransactionBO
 			End If
 
 			If changed Then
-				OnBusinessFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.Address))
+				RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.Address))
 			End If
 
 		End Set
@@ -444,7 +444,7 @@ Partial Public Class TransactionBO
 			End If
 
 			If changed Then
-				OnBusinessFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.City))
+				RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.City))
 			End If
 
 		End Set
@@ -486,7 +486,7 @@ Partial Public Class TransactionBO
 			End If
 
 			If changed Then
-				OnBusinessFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.State))
+				RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.State))
 			End If
 
 		End Set
@@ -528,7 +528,7 @@ Partial Public Class TransactionBO
 			End If
 
 			If changed Then
-				OnBusinessFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.PostCode))
+				RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.PostCode))
 			End If
 
 		End Set
@@ -563,7 +563,7 @@ Partial Public Class TransactionBO
 			row("Capital") = Value
 
 			If changed Then
-				OnBusinessFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.Capital))
+				RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.Capital))
 			End If
 		End Set
 	End Property
@@ -595,7 +595,7 @@ Partial Public Class TransactionBO
 			row("Export") = Value
 
 			If changed Then
-				OnBusinessFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.Export))
+				RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.Export))
 			End If
 		End Set
 	End Property
@@ -640,7 +640,7 @@ Partial Public Class TransactionBO
 			End If
 
 			If changed Then
-				OnBusinessFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.SplitTotalAmt))
+				RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.SplitTotalAmt))
 			End If
 
 		End Set
@@ -684,7 +684,7 @@ Partial Public Class TransactionBO
 			End If
 
 			If changed Then
-				OnBusinessFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.GrossAmt))
+				RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.GrossAmt))
 			End If
 
 		End Set

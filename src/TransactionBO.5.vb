@@ -28,7 +28,7 @@ Partial Public Class TransactionBO
         Get
             ' DBNull has to be tested first, because CType of DBNull.Value to Double throws
             ' InvalidCastException.
-            Dim GrossAmtBusinessValue As Object = CurrentRow(TransactionBOFieldNames.GrossAmtBusiness)
+            Dim GrossAmtBusinessValue As Object = CurrentRow(TransactionBOFieldNames.GrossAmtBusiness.ToString)
             If (GrossAmtBusinessValue Is DBNull.Value) Then
                 Return Nothing
             Else
@@ -47,7 +47,7 @@ Partial Public Class TransactionBO
     <System.ComponentModel.Description("GrossAmtPrivate")> _
     Public ReadOnly Property GrossAmtPrivate() As Nullable(Of Double)
         Get
-            Dim GrossAmtPrivateValue As Object = CurrentRow(TransactionBOFieldNames.GrossAmtPrivate)
+            Dim GrossAmtPrivateValue As Object = CurrentRow(TransactionBOFieldNames.GrossAmtPrivate.ToString)
             If (GrossAmtPrivateValue Is DBNull.Value) Then
                 Return Nothing
             Else
@@ -66,7 +66,7 @@ Partial Public Class TransactionBO
     <System.ComponentModel.Description("BusinessPercent")> _
     Public Property BusinessPercent() As Nullable(Of Double)
         Get
-            Dim BusinessPercentValue As Object = CurrentRow(TransactionBOFieldNames.BusinessPercent)
+            Dim BusinessPercentValue As Object = CurrentRow(TransactionBOFieldNames.BusinessPercent.ToString)
             If (BusinessPercentValue Is DBNull.Value) Then
                 Return Nothing
             Else
@@ -82,11 +82,11 @@ Partial Public Class TransactionBO
                     ' This compares the incoming value before rounding with the stored value,
                     ' which was already rounded. Setting 15.001 over a stored 15 therefore
                     ' raises the change event, even though 15 is written back.
-                    If Not .Item(TransactionBOFieldNames.BusinessPercent).Equals(Value.Value) Then
+                    If Not .Item(TransactionBOFieldNames.BusinessPercent.ToString).Equals(Value.Value) Then
                         IsDirty = True
                     End If
                 Else
-                    If Not .Item(TransactionBOFieldNames.BusinessPercent).Equals(DBNull.Value) Then
+                    If Not .Item(TransactionBOFieldNames.BusinessPercent.ToString).Equals(DBNull.Value) Then
                         IsDirty = True
                     End If
                 End If
@@ -94,16 +94,16 @@ Partial Public Class TransactionBO
                     ' Math.Round defaults to round-half-to-even, so 2.125 is stored as 2.12,
                     ' not 2.13. A caller that wants half-away-from-zero must round before
                     ' setting.
-                    .Item(TransactionBOFieldNames.BusinessPercent) = Math.Round(Value.Value, 2)
+                    .Item(TransactionBOFieldNames.BusinessPercent.ToString) = Math.Round(Value.Value, 2)
                 Else
-                    .Item(TransactionBOFieldNames.BusinessPercent) = DBNull.Value
+                    .Item(TransactionBOFieldNames.BusinessPercent.ToString) = DBNull.Value
                 End If
             End With
             ' The event is raised only after the row holds the new value, so handlers that
             ' read BusinessPercent see the value just set. Setting the same value again raises
             ' nothing.
             If IsDirty Then
-                OnTransactionBOFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.BusinessPercent))
+                RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.BusinessPercent))
             End If
         End Set
     End Property
@@ -118,7 +118,7 @@ Partial Public Class TransactionBO
     <System.ComponentModel.Description("TaxCode")> _
     Public Property TaxCode() As String
         Get
-            Dim TaxCodeValue As Object = CurrentRow(TransactionBOFieldNames.TaxCode)
+            Dim TaxCodeValue As Object = CurrentRow(TransactionBOFieldNames.TaxCode.ToString)
             If (TaxCodeValue Is DBNull.Value) Then
                 ' A null tax code reads back as "", never Nothing. Code that tests the result
                 ' for Nothing will never see a missing code.
@@ -137,25 +137,25 @@ Partial Public Class TransactionBO
                     ' The stored string's Equals is ordinal and case-sensitive, so changing
                     ' "gst" to "GST" counts as a change and raises the event. If the column
                     ' held DBNull, this is always a change.
-                    If Not .Item(TransactionBOFieldNames.TaxCode).Equals(Value) Then
+                    If Not .Item(TransactionBOFieldNames.TaxCode.ToString).Equals(Value) Then
                         IsDirty = True
                     End If
                 Else
                     ' DBNull.Value is a single shared instance, so this matches only when the
                     ' column is already null. Clearing an already empty tax code raises no
                     ' event.
-                    If Not .Item(TransactionBOFieldNames.TaxCode).Equals(DBNull.Value) Then
+                    If Not .Item(TransactionBOFieldNames.TaxCode.ToString).Equals(DBNull.Value) Then
                         IsDirty = True
                     End If
                 End If
                 If Value <> String.Empty Then
-                    .Item(TransactionBOFieldNames.TaxCode) = Value
+                    .Item(TransactionBOFieldNames.TaxCode.ToString) = Value
                 Else
-                    .Item(TransactionBOFieldNames.TaxCode) = DBNull.Value
+                    .Item(TransactionBOFieldNames.TaxCode.ToString) = DBNull.Value
                 End If
             End With
             If IsDirty Then
-                OnTransactionBOFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.TaxCode))
+                RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.TaxCode))
             End If
         End Set
     End Property
@@ -170,7 +170,7 @@ Partial Public Class TransactionBO
     <System.ComponentModel.Description("TaxPercent")> _
     Public Property TaxPercent() As Nullable(Of Double)
         Get
-            Dim TaxPercentValue As Object = CurrentRow(TransactionBOFieldNames.TaxPercent)
+            Dim TaxPercentValue As Object = CurrentRow(TransactionBOFieldNames.TaxPercent.ToString)
             ' A null rate reads back as Nothing rather than 0, so callers must handle the
             ' missing case before doing arithmetic.
             If (TaxPercentValue Is DBNull.Value) Then
@@ -185,24 +185,24 @@ Partial Public Class TransactionBO
                 If Value.HasValue Then
                     ' This uses the same unrounded comparison as BusinessPercent. Setting
                     ' 8.004 over a stored 8 raises the event, yet 8 is what gets stored.
-                    If Not .Item(TransactionBOFieldNames.TaxPercent).Equals(Value.Value) Then
+                    If Not .Item(TransactionBOFieldNames.TaxPercent.ToString).Equals(Value.Value) Then
                         IsDirty = True
                     End If
                 Else
-                    If Not .Item(TransactionBOFieldNames.TaxPercent).Equals(DBNull.Value) Then
+                    If Not .Item(TransactionBOFieldNames.TaxPercent.ToString).Equals(DBNull.Value) Then
                         IsDirty = True
                     End If
                 End If
                 If Value.HasValue Then
                     ' This uses the same two-place, half-to-even rounding as BusinessPercent,
                     ' so 7.125 is stored as 7.12.
-                    .Item(TransactionBOFieldNames.TaxPercent) = Math.Round(Value.Value, 2)
+                    .Item(TransactionBOFieldNames.TaxPercent.ToString) = Math.Round(Value.Value, 2)
                 Else
-                    .Item(TransactionBOFieldNames.TaxPercent) = DBNull.Value
+                    .Item(TransactionBOFieldNames.TaxPercent.ToString) = DBNull.Value
                 End If
             End With
             If IsDirty Then
-                OnTransactionBOFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.TaxPercent))
+                RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.TaxPercent))
             End If
         End Set
     End Property
@@ -217,7 +217,7 @@ Partial Public Class TransactionBO
     <System.ComponentModel.Description("TaxAmt")> _
     Public Property TaxAmt() As Nullable(Of Double)
         Get
-            Dim TaxAmtValue As Object = CurrentRow(TransactionBOFieldNames.TaxAmt)
+            Dim TaxAmtValue As Object = CurrentRow(TransactionBOFieldNames.TaxAmt.ToString)
             If (TaxAmtValue Is DBNull.Value) Then
                 ' Nothing here means no tax amount is stored, which is different from a stored
                 ' 0.
@@ -232,11 +232,11 @@ Partial Public Class TransactionBO
                 If Value.HasValue Then
                     ' The comparison uses the unrounded amount. Setting 3.001 over a stored 3
                     ' is reported as a change, yet 3 is what stays in the row.
-                    If Not .Item(TransactionBOFieldNames.TaxAmt).Equals(Value.Value) Then
+                    If Not .Item(TransactionBOFieldNames.TaxAmt.ToString).Equals(Value.Value) Then
                         IsDirty = True
                     End If
                 Else
-                    If Not .Item(TransactionBOFieldNames.TaxAmt).Equals(DBNull.Value) Then
+                    If Not .Item(TransactionBOFieldNames.TaxAmt.ToString).Equals(DBNull.Value) Then
                         IsDirty = True
                     End If
                 End If
@@ -244,13 +244,13 @@ Partial Public Class TransactionBO
                     ' The tax amount is kept to cents with half-to-even rounding. For example,
                     ' 3.375 becomes 3.38 and 3.385 is not guaranteed to become 3.39, because
                     ' of binary representation.
-                    .Item(TransactionBOFieldNames.TaxAmt) = Math.Round(Value.Value, 2)
+                    .Item(TransactionBOFieldNames.TaxAmt.ToString) = Math.Round(Value.Value, 2)
                 Else
-                    .Item(TransactionBOFieldNames.TaxAmt) = DBNull.Value
+                    .Item(TransactionBOFieldNames.TaxAmt.ToString) = DBNull.Value
                 End If
             End With
             If IsDirty Then
-                OnTransactionBOFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.TaxAmt))
+                RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.TaxAmt))
             End If
         End Set
     End Property
@@ -265,7 +265,7 @@ Partial Public Class TransactionBO
     <System.ComponentModel.Description("TaxAmtPrivate")> _
     Public ReadOnly Property TaxAmtPrivate() As Nullable(Of Double)
         Get
-            Dim TaxAmtPrivateValue As Object = CurrentRow(TransactionBOFieldNames.TaxAmtPrivate)
+            Dim TaxAmtPrivateValue As Object = CurrentRow(TransactionBOFieldNames.TaxAmtPrivate.ToString)
             If (TaxAmtPrivateValue Is DBNull.Value) Then
                 Return Nothing
             Else
@@ -284,7 +284,7 @@ Partial Public Class TransactionBO
     <System.ComponentModel.Description("TaxAmtBusiness")> _
     Public ReadOnly Property TaxAmtBusiness() As Nullable(Of Double)
         Get
-            Dim TaxAmtBusinessValue As Object = CurrentRow(TransactionBOFieldNames.TaxAmtBusiness)
+            Dim TaxAmtBusinessValue As Object = CurrentRow(TransactionBOFieldNames.TaxAmtBusiness.ToString)
             If (TaxAmtBusinessValue Is DBNull.Value) Then
                 Return Nothing
             Else
@@ -303,7 +303,7 @@ Partial Public Class TransactionBO
     <System.ComponentModel.Description("NetAmtPrivate")> _
     Public ReadOnly Property NetAmtPrivate() As Nullable(Of Double)
         Get
-            Dim NetAmtPrivateValue As Object = CurrentRow(TransactionBOFieldNames.NetAmtPrivate)
+            Dim NetAmtPrivateValue As Object = CurrentRow(TransactionBOFieldNames.NetAmtPrivate.ToString)
             If (NetAmtPrivateValue Is DBNull.Value) Then
                 Return Nothing
             Else
@@ -322,7 +322,7 @@ Partial Public Class TransactionBO
     <System.ComponentModel.Description("NetAmtBusiness")> _
     Public ReadOnly Property NetAmtBusiness() As Nullable(Of Double)
         Get
-            Dim NetAmtBusinessValue As Object = CurrentRow(TransactionBOFieldNames.NetAmtBusiness)
+            Dim NetAmtBusinessValue As Object = CurrentRow(TransactionBOFieldNames.NetAmtBusiness.ToString)
             If (NetAmtBusinessValue Is DBNull.Value) Then
                 Return Nothing
             Else
@@ -341,7 +341,7 @@ Partial Public Class TransactionBO
     <System.ComponentModel.Description("NetAmt")> _
     Public ReadOnly Property NetAmt() As Nullable(Of Double)
         Get
-            Dim NetAmtValue As Object = CurrentRow(TransactionBOFieldNames.NetAmt)
+            Dim NetAmtValue As Object = CurrentRow(TransactionBOFieldNames.NetAmt.ToString)
             If (NetAmtValue Is DBNull.Value) Then
                 Return Nothing
             Else
@@ -360,7 +360,7 @@ Partial Public Class TransactionBO
     <System.ComponentModel.Description("Notes")> _
     Public Property Notes() As String
         Get
-            Dim NotesValue As Object = CurrentRow(TransactionBOFieldNames.Notes)
+            Dim NotesValue As Object = CurrentRow(TransactionBOFieldNames.Notes.ToString)
             If (NotesValue Is DBNull.Value) Then
                 Return String.Empty
             Else
@@ -375,22 +375,22 @@ Partial Public Class TransactionBO
                 If Value <> String.Empty Then
                     ' The comparison is ordinal, so notes that differ only in case or trailing
                     ' spaces count as changed.
-                    If Not .Item(TransactionBOFieldNames.Notes).Equals(Value) Then
+                    If Not .Item(TransactionBOFieldNames.Notes.ToString).Equals(Value) Then
                         IsDirty = True
                     End If
                 Else
-                    If Not .Item(TransactionBOFieldNames.Notes).Equals(DBNull.Value) Then
+                    If Not .Item(TransactionBOFieldNames.Notes.ToString).Equals(DBNull.Value) Then
                         IsDirty = True
                     End If
                 End If
                 If Value <> String.Empty Then
-                    .Item(TransactionBOFieldNames.Notes) = Value
+                    .Item(TransactionBOFieldNames.Notes.ToString) = Value
                 Else
-                    .Item(TransactionBOFieldNames.Notes) = DBNull.Value
+                    .Item(TransactionBOFieldNames.Notes.ToString) = DBNull.Value
                 End If
             End With
             If IsDirty Then
-                OnTransactionBOFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.Notes))
+                RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.Notes))
             End If
         End Set
     End Property
@@ -405,7 +405,7 @@ Partial Public Class TransactionBO
     <System.ComponentModel.Description("ItemCode")> _
     Public Property ItemCode() As String
         Get
-            Dim ItemCodeValue As Object = CurrentRow(TransactionBOFieldNames.ItemCode)
+            Dim ItemCodeValue As Object = CurrentRow(TransactionBOFieldNames.ItemCode.ToString)
             If (ItemCodeValue Is DBNull.Value) Then
                 Return String.Empty
             Else
@@ -418,22 +418,22 @@ Partial Public Class TransactionBO
                 ' An empty or Nothing item code is stored as DBNull, and the getter reads it
                 ' back as "".
                 If Value <> String.Empty Then
-                    If Not .Item(TransactionBOFieldNames.ItemCode).Equals(Value) Then
+                    If Not .Item(TransactionBOFieldNames.ItemCode.ToString).Equals(Value) Then
                         IsDirty = True
                     End If
                 Else
-                    If Not .Item(TransactionBOFieldNames.ItemCode).Equals(DBNull.Value) Then
+                    If Not .Item(TransactionBOFieldNames.ItemCode.ToString).Equals(DBNull.Value) Then
                         IsDirty = True
                     End If
                 End If
                 If Value <> String.Empty Then
-                    .Item(TransactionBOFieldNames.ItemCode) = Value
+                    .Item(TransactionBOFieldNames.ItemCode.ToString) = Value
                 Else
-                    .Item(TransactionBOFieldNames.ItemCode) = DBNull.Value
+                    .Item(TransactionBOFieldNames.ItemCode.ToString) = DBNull.Value
                 End If
             End With
             If IsDirty Then
-                OnTransactionBOFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.ItemCode))
+                RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.ItemCode))
             End If
         End Set
     End Property
@@ -448,7 +448,7 @@ Partial Public Class TransactionBO
     <System.ComponentModel.Description("Qty")> _
     Public Property Qty() As Nullable(Of Double)
         Get
-            Dim QtyValue As Object = CurrentRow(TransactionBOFieldNames.Qty)
+            Dim QtyValue As Object = CurrentRow(TransactionBOFieldNames.Qty.ToString)
             If (QtyValue Is DBNull.Value) Then
                 Return Nothing
             Else
@@ -461,24 +461,24 @@ Partial Public Class TransactionBO
                 If Value.HasValue Then
                     ' This is exact Double equality with no rounding. Setting 0.1 + 0.2
                     ' (0.30000000000000004) over a stored 0.3 counts as a change.
-                    If Not .Item(TransactionBOFieldNames.Qty).Equals(Value.Value) Then
+                    If Not .Item(TransactionBOFieldNames.Qty.ToString).Equals(Value.Value) Then
                         IsDirty = True
                     End If
                 Else
-                    If Not .Item(TransactionBOFieldNames.Qty).Equals(DBNull.Value) Then
+                    If Not .Item(TransactionBOFieldNames.Qty.ToString).Equals(DBNull.Value) Then
                         IsDirty = True
                     End If
                 End If
                 If Value.HasValue Then
                     ' Unlike the percent and tax fields, quantity is stored unrounded, so
                     ' 1.3333 stays 1.3333.
-                    .Item(TransactionBOFieldNames.Qty) = Value.Value
+                    .Item(TransactionBOFieldNames.Qty.ToString) = Value.Value
                 Else
-                    .Item(TransactionBOFieldNames.Qty) = DBNull.Value
+                    .Item(TransactionBOFieldNames.Qty.ToString) = DBNull.Value
                 End If
             End With
             If IsDirty Then
-                OnTransactionBOFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.Qty))
+                RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.Qty))
             End If
         End Set
     End Property
@@ -493,7 +493,7 @@ Partial Public Class TransactionBO
     <System.ComponentModel.Description("UnitPrice")> _
     Public Property UnitPrice() As Nullable(Of Double)
         Get
-            Dim UnitPriceValue As Object = CurrentRow(TransactionBOFieldNames.UnitPrice)
+            Dim UnitPriceValue As Object = CurrentRow(TransactionBOFieldNames.UnitPrice.ToString)
             If (UnitPriceValue Is DBNull.Value) Then
                 Return Nothing
             Else
@@ -506,24 +506,24 @@ Partial Public Class TransactionBO
                 If Value.HasValue Then
                     ' This is exact Double equality, so a price differing only in a far
                     ' decimal place, such as 9.99 against 9.9900000001, raises the event.
-                    If Not .Item(TransactionBOFieldNames.UnitPrice).Equals(Value.Value) Then
+                    If Not .Item(TransactionBOFieldNames.UnitPrice.ToString).Equals(Value.Value) Then
                         IsDirty = True
                     End If
                 Else
-                    If Not .Item(TransactionBOFieldNames.UnitPrice).Equals(DBNull.Value) Then
+                    If Not .Item(TransactionBOFieldNames.UnitPrice.ToString).Equals(DBNull.Value) Then
                         IsDirty = True
                     End If
                 End If
                 If Value.HasValue Then
                     ' Unit price is stored as given, without two-place rounding, so 0.125
                     ' stays 0.125.
-                    .Item(TransactionBOFieldNames.UnitPrice) = Value.Value
+                    .Item(TransactionBOFieldNames.UnitPrice.ToString) = Value.Value
                 Else
-                    .Item(TransactionBOFieldNames.UnitPrice) = DBNull.Value
+                    .Item(TransactionBOFieldNames.UnitPrice.ToString) = DBNull.Value
                 End If
             End With
             If IsDirty Then
-                OnTransactionBOFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.UnitPrice))
+                RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.UnitPrice))
             End If
         End Set
     End Property
@@ -538,7 +538,7 @@ Partial Public Class TransactionBO
     <System.ComponentModel.Description("InsUser")> _
     Public Property InsUser() As String
         Get
-            Dim InsUserValue As Object = CurrentRow(TransactionBOFieldNames.InsUser)
+            Dim InsUserValue As Object = CurrentRow(TransactionBOFieldNames.InsUser.ToString)
             If (InsUserValue Is DBNull.Value) Then
                 Return String.Empty
             Else
@@ -551,22 +551,22 @@ Partial Public Class TransactionBO
                 ' As with the other string columns, Nothing and "" both store DBNull and raise
                 ' the event only if the column held a value.
                 If Value <> String.Empty Then
-                    If Not .Item(TransactionBOFieldNames.InsUser).Equals(Value) Then
+                    If Not .Item(TransactionBOFieldNames.InsUser.ToString).Equals(Value) Then
                         IsDirty = True
                     End If
                 Else
-                    If Not .Item(TransactionBOFieldNames.InsUser).Equals(DBNull.Value) Then
+                    If Not .Item(TransactionBOFieldNames.InsUser.ToString).Equals(DBNull.Value) Then
                         IsDirty = True
                     End If
                 End If
                 If Value <> String.Empty Then
-                    .Item(TransactionBOFieldNames.InsUser) = Value
+                    .Item(TransactionBOFieldNames.InsUser.ToString) = Value
                 Else
-                    .Item(TransactionBOFieldNames.InsUser) = DBNull.Value
+                    .Item(TransactionBOFieldNames.InsUser.ToString) = DBNull.Value
                 End If
             End With
             If IsDirty Then
-                OnTransactionBOFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.InsUser))
+                RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.InsUser))
             End If
         End Set
     End Property
@@ -581,7 +581,7 @@ Partial Public Class TransactionBO
     <System.ComponentModel.Description("InsDate")> _
     Public Property InsDate() As Nullable(Of DateTime)
         Get
-            Dim InsDateValue As Object = CurrentRow(TransactionBOFieldNames.InsDate)
+            Dim InsDateValue As Object = CurrentRow(TransactionBOFieldNames.InsDate.ToString)
             If (InsDateValue Is DBNull.Value) Then
                 Return Nothing
             Else
@@ -595,24 +595,24 @@ Partial Public Class TransactionBO
                     ' DateTime.Equals compares ticks only and ignores Kind. A local and a UTC
                     ' value with the same ticks count as unchanged and raise no event, though
                     ' the new value is still written.
-                    If Not .Item(TransactionBOFieldNames.InsDate).Equals(Value.Value) Then
+                    If Not .Item(TransactionBOFieldNames.InsDate.ToString).Equals(Value.Value) Then
                         IsDirty = True
                     End If
                 Else
-                    If Not .Item(TransactionBOFieldNames.InsDate).Equals(DBNull.Value) Then
+                    If Not .Item(TransactionBOFieldNames.InsDate.ToString).Equals(DBNull.Value) Then
                         IsDirty = True
                     End If
                 End If
                 If Value.HasValue Then
                     ' The full DateTime is stored, including its time of day, so two values on
                     ' the same day but at different times count as a change.
-                    .Item(TransactionBOFieldNames.InsDate) = Value.Value
+                    .Item(TransactionBOFieldNames.InsDate.ToString) = Value.Value
                 Else
-                    .Item(TransactionBOFieldNames.InsDate) = DBNull.Value
+                    .Item(TransactionBOFieldNames.InsDate.ToString) = DBNull.Value
                 End If
             End With
             If IsDirty Then
-                OnTransactionBOFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.InsDate))
+                RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.InsDate))
             End If
         End Set
     End Property
@@ -627,7 +627,7 @@ Partial Public Class TransactionBO
     <System.ComponentModel.Description("UpdUser")> _
     Public Property UpdUser() As String
         Get
-            Dim UpdUserValue As Object = CurrentRow(TransactionBOFieldNames.UpdUser)
+            Dim UpdUserValue As Object = CurrentRow(TransactionBOFieldNames.UpdUser.ToString)
             If (UpdUserValue Is DBNull.Value) Then
                 Return String.Empty
             Else
@@ -640,22 +640,22 @@ Partial Public Class TransactionBO
                 If Value <> String.Empty Then
                     ' The user name comparison is ordinal and case-sensitive, so "Admin"
                     ' replacing "admin" is reported as a change.
-                    If Not .Item(TransactionBOFieldNames.UpdUser).Equals(Value) Then
+                    If Not .Item(TransactionBOFieldNames.UpdUser.ToString).Equals(Value) Then
                         IsDirty = True
                     End If
                 Else
-                    If Not .Item(TransactionBOFieldNames.UpdUser).Equals(DBNull.Value) Then
+                    If Not .Item(TransactionBOFieldNames.UpdUser.ToString).Equals(DBNull.Value) Then
                         IsDirty = True
                     End If
                 End If
                 If Value <> String.Empty Then
-                    .Item(TransactionBOFieldNames.UpdUser) = Value
+                    .Item(TransactionBOFieldNames.UpdUser.ToString) = Value
                 Else
-                    .Item(TransactionBOFieldNames.UpdUser) = DBNull.Value
+                    .Item(TransactionBOFieldNames.UpdUser.ToString) = DBNull.Value
                 End If
             End With
             If IsDirty Then
-                OnTransactionBOFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.UpdUser))
+                RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.UpdUser))
             End If
         End Set
     End Property
@@ -670,7 +670,7 @@ Partial Public Class TransactionBO
     <System.ComponentModel.Description("UpdDate")> _
     Public Property UpdDate() As Nullable(Of DateTime)
         Get
-            Dim UpdDateValue As Object = CurrentRow(TransactionBOFieldNames.UpdDate)
+            Dim UpdDateValue As Object = CurrentRow(TransactionBOFieldNames.UpdDate.ToString)
             If (UpdDateValue Is DBNull.Value) Then
                 Return Nothing
             Else
@@ -683,22 +683,22 @@ Partial Public Class TransactionBO
                 If Value.HasValue Then
                     ' The same ticks-only comparison as InsDate applies, so a value differing
                     ' only in Kind raises no change event.
-                    If Not .Item(TransactionBOFieldNames.UpdDate).Equals(Value.Value) Then
+                    If Not .Item(TransactionBOFieldNames.UpdDate.ToString).Equals(Value.Value) Then
                         IsDirty = True
                     End If
                 Else
-                    If Not .Item(TransactionBOFieldNames.UpdDate).Equals(DBNull.Value) Then
+                    If Not .Item(TransactionBOFieldNames.UpdDate.ToString).Equals(DBNull.Value) Then
                         IsDirty = True
                     End If
                 End If
                 If Value.HasValue Then
-                    .Item(TransactionBOFieldNames.UpdDate) = Value.Value
+                    .Item(TransactionBOFieldNames.UpdDate.ToString) = Value.Value
                 Else
-                    .Item(TransactionBOFieldNames.UpdDate) = DBNull.Value
+                    .Item(TransactionBOFieldNames.UpdDate.ToString) = DBNull.Value
                 End If
             End With
             If IsDirty Then
-                OnTransactionBOFieldChanged(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.UpdDate))
+                RaiseFieldPropertyChangedEvent(Me, New TransactionBOFieldChangedEventArgs(TransactionBOFieldNames.UpdDate))
             End If
         End Set
     End Property

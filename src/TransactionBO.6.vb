@@ -1,7 +1,7 @@
 Imports MicroFour.StrataFrame.Business
 Imports MicroFour.StrataFrame.Security
 Imports FenlaBex.Base
-Imports GARDENOR.Library
+Imports GTS.Library
 
 Partial Public Class TransactionBO
    Inherits BusinessLayer
@@ -40,7 +40,7 @@ Partial Public Class TransactionBO
    End Property
    Protected Overrides ReadOnly Property PropertyDescriptors As PropertyDescriptorDictionary
       Get
-         Return _propertyDescriptors
+         Return statProperties
       End Get
    End Property
 

@@ -1,5 +1,5 @@
-Imports Gardenor.Library.Sql
-Imports Gardenor.Library.Sql.Extensions
+Imports GTS.Library
+Imports GTS.Library.Common
 Imports MicroFour.StrataFrame.Business
 Imports MicroFour.StrataFrame.Configuration
 
@@ -90,7 +90,7 @@ Partial Public Class TransactionBO
 
 #Region " Property Descriptor Class "
 
-    Partial Private Class FieldPropertyDescriptor
+    Partial Private Class FieldDescriptor
         Inherits FieldPropertyDescriptor(Of TransactionBOFieldNames)
 
         ''' <summary>

@@ -27,6 +27,17 @@ Partial Public Class TransactionBO
     Private Shared _fieldInfoInitialized As Boolean
     Private Shared _propertyDescriptors As PropertyDescriptorDictionary
 
+    ''' <summary>
+    ''' The maps that the shared constructor fills (TransactionBO.2.vb); the field information
+    ''' overrides return these.
+    ''' </summary>
+    Private Shared statProperties As PropertyDescriptorDictionary
+    Private Shared _PrimaryKeyFields As String()
+    Private Shared _PrimaryKeyIsAutoInc As Boolean
+    Private Shared _BusinessFieldNames As List(Of String)
+    Private Shared _FieldNativeDbTypes As Dictionary(Of String, Integer)
+    Private Shared _FieldAliases As Dictionary(Of String, String)
+
     Private Const Constant1 As Integer = 2
     Private Const Constant2 As Integer = 2
     Private Const Constant3 As Integer = 2
@@ -41,6 +52,19 @@ Partial Public Class TransactionBO
     Private _accountCodes As AccountBO
 
 #End Region
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Private Sub InitializeComponent()
+        Me.PrimaryKeyIsAutoIncremented = _PrimaryKeyIsAutoInc
+        AddDataAnnotationEvents()
+    End Sub
+
+    ''' <summary>The transactions' table under the name that the fills' SQL reads.</summary>
+    Private ReadOnly Property MemberTableName() As String
+        Get
+            Return "TransactionBO"
+        End Get
+    End Property
 
 #Region " Business Rules "
 

@@ -282,6 +282,8 @@ End Class ' End Class Definition
 
 #Region "Field Attributes"
 
+    Private Const Schema_TRANSACTION As String = "dbo"
+    Private Const Schema_CHECKBOOK As String = "FenlaBex"
     Private Shared mPrimaryKeyFields As String()
     Private Shared mAllFieldsList As List(Of String)
     Private Shared mFieldDbTypes As Dictionary(Of String, System.Data.DbType)
