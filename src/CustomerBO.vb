@@ -222,7 +222,7 @@ Public Class CustomerBO
 
   Public Overrides ReadOnly Property Database() As String
     Get
-      Return ""
+      Return "FenlaBex"
     End Get
   End Property
 
@@ -234,13 +234,13 @@ Public Class CustomerBO
 
   Public Overrides ReadOnly Property TableName() As String
     Get
-      Return ""
+      Return "Customer"
     End Get
   End Property
 
   Public Overrides ReadOnly Property TableSchema() As String
     Get
-      Return ""
+      Return "dbo"
     End Get
   End Property
 

@@ -141,7 +141,7 @@ Public Class DatabaseControlBO
 
 	Public Overrides ReadOnly Property Database() As String
 		Get
-			Return "DATABASE_NAME"
+			Return "FenlaBex"
 		End Get
 	End Property
 
@@ -153,7 +153,7 @@ Public Class DatabaseControlBO
 
 	Public Overrides ReadOnly Property TableName() As String
 		Get
-			Return "TABLE_NAME"
+			Return "DatabaseControl"
 		End Get
 	End Property
 

@@ -12,10 +12,10 @@ Partial Public Class TransactionBO
     ''' therefore fails at first use, not at compile time.
     ''' </summary>
     Shared Sub New()
-        ' TransactionID is the single key field and is flagged as not auto-incrementing. Like
-        ' any other field, it is registered as Int32 in every map below.
+        ' TransactionID is the single key field; the database numbers it (auto-incrementing).
+        ' Like any other field, it is registered as Int32 in every map below.
         _PrimaryKeyFields = New String() {"TransactionID"}
-        _PrimaryKeyIsAutoInc = False
+        _PrimaryKeyIsAutoInc = True
 
         '*  Build the PropertyDescriptor and FieldMap Collections
         statProperties = New PropertyDescriptorDictionary(46)

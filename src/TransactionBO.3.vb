@@ -98,21 +98,8 @@ Partial Public Class TransactionBO
       Dim AccountGroupControl As RequiredField = New RequiredField
       Dim TransactionDateControl As RequiredField = New RequiredField
       Dim AccountCodeControl As RequiredField = New RequiredField
-      Dim CardHolderNameControl As RequiredField = New RequiredField
-      Dim GLCodeControl As RequiredField = New RequiredField
-      Dim AmountControl As RequiredField = New RequiredField
-      Dim TransactionTypeControl As RequiredField = New RequiredField
          
-      Dim TransactionCodeControl As RequiredField = New RequiredField
-      Dim SpendTypeControl As RequiredField = New RequiredField
-      Dim ModeOfTransactionControl As RequiredField = New RequiredField
-      Dim CardHolderIDControl As RequiredField = New RequiredField
-      Dim RuleRefIDControl As RequiredField = New RequiredField
-      Dim GroupIDControl As RequiredField = New RequiredField
       Dim RecordTypeControl As RequiredField = New RequiredField
-      Dim TransactionDateTimeControl As RequiredField = New RequiredField
-      Dim AVS_DateControl As RequiredField = New RequiredField
-      Dim ERP_UPDControl As RequiredField = New RequiredField
       
       TransactionIDControl.FieldName = "TransactionID"
       
@@ -126,53 +113,27 @@ Partial Public Class TransactionBO
       AccountCodeControl.FieldName = "AccountCode"
       
       AccountCodeControl.FieldType = SqlDbType.Variant
-      CardHolderNameControl.FieldName = "CardHolderName"
       
-      CardHolderNameControl.FieldType = SqlDbType.Variant
-      GLCodeControl.FieldName = "GLCode"
       
-      GLCodeControl.FieldType = SqlDbType.Variant
-      AmountControl.FieldName = "Amount"
       
-      AmountControl.FieldType = SqlDbType.Variant
-      TransactionTypeControl.FieldName = "TransactionType"
       
-      TransactionTypeControl.FieldType = SqlDbType.Text
       
-      TransactionCodeControl.FieldName = "TransactionCode"
       
-      TransactionCodeControl.FieldType = SqlDbType.Variant
-      SpendTypeControl.FieldName = "SpendType"
       
-      SpendTypeControl.FieldType = SqlDbType.Variant
-      ModeOfTransactionControl.FieldName = "ModeOfTransaction"
       
-      ModeOfTransactionControl.FieldType = SqlDbType.Variant
-      CardHolderIDControl.FieldName = "CardHolderID"
       
-      CardHolderIDControl.FieldType = SqlDbType.Variant
-      RuleRefIDControl.FieldName = "RuleRefID"
       
-      RuleRefIDControl.FieldType = SqlDbType.Variant
-      GroupIDControl.FieldName = "GroupID"
       
-      GroupIDControl.FieldType = SqlDbType.Variant
       RecordTypeControl.FieldName = "RecordType"
       
       RecordTypeControl.FieldType = SqlDbType.Text
-      TransactionDateTimeControl.FieldName = "TransactionDateTime"
       
-      TransactionDateTimeControl.FieldType = SqlDbType.Variant
-      AVS_DateControl.FieldName = "AVS_Date"
       
-      AVS_DateControl.FieldType = SqlDbType.Variant
-      ERP_UPDControl.FieldName = "ERP_UPD"
       
-      ERP_UPDControl.FieldType = SqlDbType.Variant
       
        ' Only the controls in this array are checked. A control created above but left out of the
        ' array has no effect, and columns absent here, such as ParentId, may stay null.
-       Me.RequiredFields.AddRange(New RequiredField() {TransactionIDControl, AccountGroupControl, TransactionDateControl, AccountCodeControl, CardHolderNameControl, GLCodeControl, AmountControl, TransactionTypeControl, TransactionCodeControl, SpendTypeControl, ModeOfTransactionControl, CardHolderIDControl, RuleRefIDControl, GroupIDControl, RecordTypeControl, TransactionDateTimeControl, AVS_DateControl, ERP_UPDControl})
+       Me.RequiredFields.AddRange(New RequiredField() {TransactionIDControl, AccountGroupControl, TransactionDateControl, AccountCodeControl, RecordTypeControl})
          
     End Sub
 
@@ -203,7 +164,7 @@ Partial Public Class TransactionBO
     Protected Overrides ReadOnly Property AllFieldNames() As String
         Get
             ' Comma-separated column names; each name must be spelled exactly as its DataColumn.
-            Return "TransactionID, ParentId, RecordType, TransactionDate, AccountGroup, AccountCode, CardHolderName, GLCode, Amount, TransactionType, TransactionCode, SpendType, ModeOfTransaction, CardHolderID, RuleRefID, GroupID, TransactionDateTime, AVS_Date, ERP_UPD"
+            Return String.Join(", ", _BusinessFieldNames)
         End Get
     End Property
 
@@ -236,52 +197,10 @@ Partial Public Class TransactionBO
     Protected Overrides Function CreateTableSchema() As DataColumn()
 
       ' The properties pass these names to CurrentRow.Item, and DataRow.Item throws
-      ' ArgumentException for a name that is not listed here. Renaming a column therefore means
-      ' renaming it in its property as well. Amount and Amount_INR are held as String while the
-      ' other amounts are Double, so sums that include them need parsing first.
-      Return New DataColumn() { _
-             New DataColumn("TransactionID", GetType(Integer)), _
-             New DataColumn("ParentId", GetType(Integer)), _
-             New DataColumn("RecordType", GetType(String)), _
-             New DataColumn("TransactionDate", GetType(DateTime)), _
-             New DataColumn("AccountGroup", GetType(String)), _
-             New DataColumn("AccountCode", GetType(String)), _
-             New DataColumn("CardHolderName", GetType(String)), _
-             New DataColumn("GLCode", GetType(String)), _
-             New DataColumn("Amount", GetType(String)), _
-             New DataColumn("PostingDate", GetType(DateTime)), _
-             New DataColumn("BatchNo", GetType(Integer)), _
-             New DataColumn("TransactionType", GetType(String)), _
-             New DataColumn("TransactionCode", GetType(String)), _
-             New DataColumn("SpendType", GetType(String)), _
-             New DataColumn("ModeOfTransaction", GetType(String)), _
-             New DataColumn("CardHolderID", GetType(String)), _
-             New DataColumn("RuleRefID", GetType(String)), _
-             New DataColumn("GroupID", GetType(String)), _
-             New DataColumn("OldRevenue", GetType(Boolean)), _
-             New DataColumn("Exceptional", GetType(Boolean)), _
-             New DataColumn("Amount_VAT_Exempt", GetType(Double)), _
-             New DataColumn("Amount_Exempt", GetType(Double)), _
-             New DataColumn("Amount_Import_VAT", GetType(Double)), _
-             New DataColumn("Amount_Nil_Rated", GetType(Double)), _
-             New DataColumn("Amount_Non_GST", GetType(Double)), _
-             New DataColumn("GST_IGST", GetType(String)), _
-             New DataColumn("Amount_Non_Eligible_ITC", GetType(Double)), _
-             New DataColumn("Amount_Eligible_ITC", GetType(Double)), _
-             New DataColumn("Export_Amount", GetType(Double)), _
-             New DataColumn("BOS_HoldAmount", GetType(Double)), _
-             New DataColumn("Reverse_Charge", GetType(Double)), _
-             New DataColumn("TDS_Amount", GetType(Double)), _
-             New DataColumn("TCS_Amount", GetType(Double)), _
-             New DataColumn("Amount_INR", GetType(String)), _
-             New DataColumn("Barcode_URL", GetType(String)), _
-             New DataColumn("ReconCurr", GetType(Double)), _
-             New DataColumn("ReconINR", GetType(Double)), _
-             New DataColumn("AdditionalKey", GetType(String)), _
-             New DataColumn("AVS_Date", GetType(DateTime)), _
-             New DataColumn("BOS_HoldType", GetType(String)), _
-             New DataColumn("ERP_UPD", GetType(DateTime))}
-      
+      ' ArgumentException for a name that is not listed here: one column for each field of the
+      ' shared maps, of the type of its descriptor.
+      Return _BusinessFieldNames.Select(Function(name) New DataColumn(name, statProperties(name).PropertyType)).ToArray()
+
     End Function
 
 #End Region

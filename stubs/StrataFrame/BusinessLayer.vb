@@ -157,7 +157,7 @@ Namespace MicroFour.StrataFrame.Business
             Return New FieldPropertyDescriptor() {}
         End Function
 
-        Public Property PrimaryKeyIsAutoIncremented As Boolean = True
+        Public Property PrimaryKeyIsAutoIncremented As Boolean
         Public Property PrimaryKeyIsUpdatable As Boolean
         Public Property AllowNullValuesOnNewRow As Boolean
 
@@ -521,7 +521,8 @@ Namespace MicroFour.StrataFrame.Business
                             cmd.CommandText = "INSERT INTO " & QualifiedTableName & " (" & String.Join(", ", cols.Select(Function(f) "[" & f & "]")) & ") VALUES (" & String.Join(", ", cols.Select(Function(f, i) "@v" & i)) & ")"
                             AddValues(cmd, row, cols)
                             cmd.ExecuteNonQuery()
-                            If PrimaryKeyIsAutoIncremented AndAlso keys.Length = 1 Then row(keys(0)) = cmd.LastInsertedId
+                            ' the key that the database numbered (left out, or sent as 0 to an AUTO_INCREMENT column)
+                            If keys.Length = 1 AndAlso cmd.LastInsertedId > 0 Then row(keys(0)) = cmd.LastInsertedId
                         Case DataRowState.Modified
                             Dim cols = fields.Where(Function(f) PrimaryKeyIsUpdatable OrElse Not keys.Contains(f)).ToList()
                             cmd.CommandText = "UPDATE " & QualifiedTableName & " SET " & String.Join(", ", cols.Select(Function(f, i) "[" & f & "] = @v" & i)) & " WHERE " & keyCondition
