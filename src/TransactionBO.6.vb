@@ -112,14 +112,14 @@ Partial Public Class TransactionBO
                rtype = Common.dquote(BusinessSettings.RecordCodeIncomePending)
          End Select
 
-         rtype = " " & TransactionBOFieldNames.RecordType & " = " & rtype
+         rtype = " " & TransactionBOFieldNames.RecordType.ToString & " = " & rtype
       Else
          rtype = ""
       End If
 
       ' For a given type, this returns rows of that type plus every row whose parent is of that
       ' type, whatever the child's own RecordType.
-      tmpSQL &= "where (" & rtype & " or " & TransactionBOFieldNames.ParentId & " in (select distinct " & TransactionBOFieldNames.TransactionID & " from " & Me.MemberTableName & " where " & rtype & "))"
+      tmpSQL &= "where (" & rtype & " or " & TransactionBOFieldNames.ParentId.ToString & " in (select distinct " & TransactionBOFieldNames.TransactionID.ToString & " from " & Me.MemberTableName & " where " & rtype & "))"
 
       ' The selection clause is appended right after the closing parenthesis, so it must start
       ' with a space and its own joining keyword.
@@ -137,16 +137,16 @@ Partial Public Class TransactionBO
 
       ' An aggregate with no GROUP BY returns one row. When nothing matches, that row's
       ' TransactionDate is null.
-      Dim tmpSQL As String = "select max(" & TransactionBOFieldNames.TransactionDate & ") as TransactionDate from TransactionBO "
+      Dim tmpSQL As String = "select max(" & TransactionBOFieldNames.TransactionDate.ToString & ") as TransactionDate from TransactionBO "
       Dim rectype As String = "where "
 
       Select Case recordType
          Case FenlaBexTransactionTypes.Expense
-            rectype &= TransactionBOFieldNames.RecordType & " = " & Common.dquote(BusinessSettings.RecordCodeExpense)
+            rectype &= TransactionBOFieldNames.RecordType.ToString & " = " & Common.dquote(BusinessSettings.RecordCodeExpense)
          Case FenlaBexTransactionTypes.Income
-            rectype &= TransactionBOFieldNames.RecordType & " = " & Common.dquote(BusinessSettings.RecordCodeIncome)
+            rectype &= TransactionBOFieldNames.RecordType.ToString & " = " & Common.dquote(BusinessSettings.RecordCodeIncome)
          Case FenlaBexTransactionTypes.UnpaidInvoice
-            rectype &= TransactionBOFieldNames.RecordType & " = " & Common.dquote(BusinessSettings.RecordCodeIncomePending)
+            rectype &= TransactionBOFieldNames.RecordType.ToString & " = " & Common.dquote(BusinessSettings.RecordCodeIncomePending)
          Case Else
             ' A comparison with null is never true, so no source rows qualify.
             rectype &= " TransactionDate > null" 'force empty dataset.
@@ -162,9 +162,9 @@ Partial Public Class TransactionBO
       'apply specific criteria
       If transactionID Is Nothing Then
          ' "= null" never matches in SQL, so a missing parent is looked up with "is null".
-         criteria = " " & TransactionBOFieldNames.ParentId & " is null "
+         criteria = " " & TransactionBOFieldNames.ParentId.ToString & " is null "
       Else
-         criteria = " " & TransactionBOFieldNames.ParentId & " = " & transactionID.ToString
+         criteria = " " & TransactionBOFieldNames.ParentId.ToString & " = " & transactionID.ToString
       End If
 
       Me.FillDataTable(criteria)
@@ -183,11 +183,11 @@ Partial Public Class TransactionBO
 
       Select Case recordType
          Case FenlaBexTransactionTypes.Expense
-            tmpCriteria &= TransactionBOFieldNames.RecordType & " = " & Common.dquote(BusinessSettings.RecordCodeExpense)
+            tmpCriteria &= TransactionBOFieldNames.RecordType.ToString & " = " & Common.dquote(BusinessSettings.RecordCodeExpense)
          Case FenlaBexTransactionTypes.Income
-            tmpCriteria &= TransactionBOFieldNames.RecordType & " = " & Common.dquote(BusinessSettings.RecordCodeIncome)
+            tmpCriteria &= TransactionBOFieldNames.RecordType.ToString & " = " & Common.dquote(BusinessSettings.RecordCodeIncome)
          Case FenlaBexTransactionTypes.UnpaidInvoice
-            tmpCriteria &= TransactionBOFieldNames.RecordType & " = " & Common.dquote(BusinessSettings.RecordCodeIncomePending)
+            tmpCriteria &= TransactionBOFieldNames.RecordType.ToString & " = " & Common.dquote(BusinessSettings.RecordCodeIncomePending)
          Case Else
             tmpCriteria &= " TransactionDate > null" 'force empty dataset.
       End Select
@@ -456,7 +456,7 @@ Partial Public Class TransactionBO
    Public Function DeleteChildren() As Boolean
       Dim retval As Boolean
       If Me.HasChildren(Me.TransactionID) Then
-         Dim parms As String = TransactionBOFieldNames.ParentId & " = " & TransactionID
+         Dim parms As String = TransactionBOFieldNames.ParentId.ToString & " = " & TransactionID
          Dim sqlDelete As String = "Delete from TransactionBo where " & parms
 
          If Me.ExecuteNonQuery(sqlDelete) > 0 Then
