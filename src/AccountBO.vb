@@ -9,6 +9,7 @@ Partial Public Class AccountBO
         ' always attached.
         AddHandler CheckRulesOnCurrentRow, AddressOf AccountBO_CheckRulesOnCurrentRow
         AddHandler SetDefaultValues, AddressOf AccountBO_SetDefaultValues
+        AddHandler BeforeSave, AddressOf AccountBO_BeforeSaveUndo
     End Sub
 
     Public Enum AccountTypes
@@ -26,7 +27,7 @@ Partial Public Class AccountBO
     ''' <param name="sortField"></param>
     ''' <remarks></remarks>
     Public Sub FillByAccountGroupSort(ByVal accountGroup As AccountTypes, ByVal sortField As String, Optional ByVal excludeSplit As Boolean = True)
-        FillByAccountGroupSort(accountGroup.ToString, sortField, excludeSplit)
+        FillByAccountGroupSort(CInt(accountGroup).ToString, sortField, excludeSplit)
     End Sub
     Public Sub FillByAccountGroupSort(ByVal accountGroup As Integer, ByVal sortField As String, Optional ByVal excludeSplit As Boolean = True)
         FillByAccountGroupSort(accountGroup.ToString, sortField, excludeSplit)
