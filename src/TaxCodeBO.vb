@@ -208,13 +208,13 @@ Public Class TaxCodeBO
 
     Public Overrides ReadOnly Property TableName() As String
         Get
-            Return "TaxCodeBO"
+            Return "TaxCode"
         End Get
     End Property
 
     Public Overrides ReadOnly Property TableSchema() As String
         Get
-            Return "DatabaseSchemaName"
+            Return "dbo"
         End Get
     End Property
 
@@ -310,7 +310,7 @@ Public Class TaxCodeBO
 #Region " Properties "
 
     '''<summary>
-    ''' This property can be set to or retrieved from the table 'TaxCodeBO' field 'TaxCode'.
+    ''' This property can be set to or retrieved from the table 'TaxCode' field 'TaxCode'.
     '''</summary>
     <System.ComponentModel.DescriptionAttribute("TaxCode")> _
     <System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
@@ -339,7 +339,7 @@ Public Class TaxCodeBO
     End Property
 
     '''<summary>
-    ''' This property can be set to or retrieved from the table 'TaxCodeBO' field 'TaxDescription'.
+    ''' This property can be set to or retrieved from the table 'TaxCode' field 'TaxDescription'.
     '''</summary>
     <System.ComponentModel.DescriptionAttribute("TaxDescription")> _
     <System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
@@ -364,7 +364,7 @@ Public Class TaxCodeBO
     End Property
 
     '''<summary>
-    ''' This property can be set to or retrieved from the table 'TaxCodeBO' field 'TaxPercent'.
+    ''' This property can be set to or retrieved from the table 'TaxCode' field 'TaxPercent'.
     '''</summary>
     <System.ComponentModel.DescriptionAttribute("TaxPercent")> _
     <System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
@@ -391,7 +391,7 @@ Public Class TaxCodeBO
     End Property
 
     '''<summary>
-    ''' This property can be set to or retrieved from the table 'TaxCodeBO' field 'InsUser'.
+    ''' This property can be set to or retrieved from the table 'TaxCode' field 'InsUser'.
     '''</summary>
     <System.ComponentModel.DescriptionAttribute("InsUser")> _
     <System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
@@ -416,7 +416,7 @@ Public Class TaxCodeBO
     End Property
 
     '''<summary>
-    ''' This property can be set to or retrieved from the table 'TaxCodeBO' field 'InsDate'.
+    ''' This property can be set to or retrieved from the table 'TaxCode' field 'InsDate'.
     '''</summary>
     <System.ComponentModel.Browsable(False)> _
     <System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
@@ -442,7 +442,7 @@ Public Class TaxCodeBO
     End Property
 
     '''<summary>
-    ''' This property can be set to or retrieved from the table 'TaxCodeBO' field 'UpdUser'.
+    ''' This property can be set to or retrieved from the table 'TaxCode' field 'UpdUser'.
     '''</summary>
     <System.ComponentModel.DescriptionAttribute("UpdUser")> _
     <System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
@@ -467,7 +467,7 @@ Public Class TaxCodeBO
     End Property
 
     '''<summary>
-    ''' This property can be set to or retrieved from the table 'TaxCodeBO' field 'UpdDate'.
+    ''' This property can be set to or retrieved from the table 'TaxCode' field 'UpdDate'.
     '''</summary>
     <System.ComponentModel.Browsable(False)> _
     <System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
