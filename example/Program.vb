@@ -15,6 +15,28 @@ Module Program
         Dim version As New DatabaseControlBO
         version.FillDataTable("")
         Console.WriteLine($"Database version {version.DatabaseVersion} ({version.DatabaseVersionName})")
+
+        Dim accounts As New AccountBO
+        accounts.NewRow()
+        accounts.AccountGroup = "3"
+        accounts.AccountCode = "FUEL"
+        accounts.Description = "Fuel and oil"
+        accounts.DefaultBusinessPercent = 80
+        accounts.Save()
+        accounts.AddSplitCodes()
+        accounts.FillByAccountGroupSort(AccountBO.AccountTypes.ExpensePrimaryProd, "Description", excludeSplit:=False)
+        Console.WriteLine("Expense accounts (group 3):")
+        For i = 0 To accounts.Count - 1
+            accounts.CurrentRowIndex = i
+            Console.WriteLine($"  {accounts.AccountCode,-6} {accounts.Description} {accounts.DefaultBusinessPercent}%")
+        Next
+
+        Dim taxCodes As New TaxCodeBO
+        taxCodes.NewRow()
+        taxCodes.TaxCode = "GST"
+        taxCodes.TaxDescription = "Goods and services tax"
+        taxCodes.TaxPercent = 10
+        taxCodes.Save()
     End Sub
 
 End Module
