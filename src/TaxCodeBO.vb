@@ -208,13 +208,13 @@ Public Class TaxCodeBO
 
     Public Overrides ReadOnly Property TableName() As String
         Get
-            Return "TaxCodeBO"
+            Return "TaxCode"
         End Get
     End Property
 
     Public Overrides ReadOnly Property TableSchema() As String
         Get
-            Return "DatabaseSchemaName"
+            Return "dbo"
         End Get
     End Property
 

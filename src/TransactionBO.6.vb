@@ -114,7 +114,8 @@ Partial Public Class TransactionBO
 
          rtype = " " & TransactionBOFieldNames.RecordType.ToString & " = " & rtype
       Else
-         rtype = ""
+         ' Always true, so All gives every type.
+         rtype = " 1 = 1"
       End If
 
       ' For a given type, this returns rows of that type plus every row whose parent is of that
@@ -289,10 +290,10 @@ Partial Public Class TransactionBO
                   CurrentRow.Item("GrossAmtBusiness") = 0
                   CurrentRow.Item("GrossAmtBusiness") = 0
                   CurrentRow.Item("TaxAmtBusiness") = 0
-                  CurrentRow.Item("GrossAmtExclusiveOfTax") = 0
+                  CurrentRow.Item("NetAmtBusiness") = 0
                   CurrentRow.Item("GrossAmtPrivate") = 0
                   CurrentRow.Item("TaxAmtPrivate") = 0
-                  CurrentRow.Item("TaxAmtPayable") = 0
+                  CurrentRow.Item("NetAmtPrivate") = 0
                   CurrentRow.Item("TaxAmt") = 0
 
                Else 'Not a split transaction.
@@ -381,7 +382,7 @@ Partial Public Class TransactionBO
 
             ' Worked example: gross 110, rate 10, business 50 percent, and TaxAmt 10 from
             ' CalculateTax. Business share = 55.00, private share = 55, business tax = 5.00,
-            ' private tax = 10 - 5 = 5, and GrossAmtExclusiveOfTax = 50.
+            ' private tax = 10 - 5 = 5, NetAmtBusiness = 50, NetAmtPrivate = 50 and NetAmt = 100.
             txBusiness = CalculateBusinessAmount(txPercent, businessPrc)
             txPrivate = txPercent - txBusiness
 
@@ -392,9 +393,9 @@ Partial Public Class TransactionBO
             CurrentRow.Item("GrossAmtPrivate") = txPrivate
             CurrentRow.Item("TaxAmtBusiness") = txBusinessTax
             CurrentRow.Item("TaxAmtPrivate") = txPrivateTax
-            CurrentRow.Item("GrossAmtExclusiveOfTax") = (txBusiness - txBusinessTax)
-            CurrentRow.Item("TaxAmtPayable") = (txPrivate - txPrivateTax)
-            CurrentRow.Item("TaxAmt") = txPercent - txTaxAmt
+            CurrentRow.Item("NetAmtBusiness") = (txBusiness - txBusinessTax)
+            CurrentRow.Item("NetAmtPrivate") = (txPrivate - txPrivateTax)
+            CurrentRow.Item("NetAmt") = txPercent - txTaxAmt
 
          End If
 
