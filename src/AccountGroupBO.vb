@@ -203,7 +203,7 @@ Public Class AccountGroupBO
     End Property
     Public Overrides ReadOnly Property TableSchema() As String
       Get
-        Return "FenlaBex"
+        Return "dbo"
       End Get
     End Property
 

@@ -64,18 +64,12 @@ Partial Public Class TransactionDetailsReportBO
                 Case TransactionBO.FenlaBexTransactionTypes.UnpaidInvoice
                     recordTypeFilter = dQuote(BusinessSettings.RecordCodeIncomePending)
             End Select
-            recordTypeFilter = "AND T.RecordType = " & recordTypeFilter
+            recordTypeFilter = " WHERE RecordType = " & recordTypeFilter
         Else
             recordTypeFilter = ""
         End If
 
-        ' The HeaderId condition is appended even when the record-type filter is empty.
-        recordTypeFilter = recordTypeFilter & " AND T.HeaderId = " & dQuote(BusinessSettings.SplitTransactionCode)
-        sqlstring = sqlstring & " WHERE Transactions.RecordType =" & recordTypeFilter _
-                            & " WHERE Split.RecordType =" & recordTypeFilter _
-                            & " WHERE Capital.RecordType =" & recordTypeFilter _
-                            & " WHERE Export.RecordType =" & recordTypeFilter _
-                            & ""
+        sqlstring = sqlstring & recordTypeFilter
         Try
             Me.FillDataTable(sqlstring) 'Dump everything that we just fetched.
         Catch ex As Exception

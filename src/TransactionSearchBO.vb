@@ -140,7 +140,7 @@ Public Class TransactionSearchBO
 
     Public Overrides ReadOnly Property Database() As String
         Get
-            Return ""
+            Return "FenlaBex"
         End Get
     End Property
 
@@ -154,13 +154,14 @@ Public Class TransactionSearchBO
 
     Public Overrides ReadOnly Property TableName() As String
         Get
-            Return ""
+            ' The view over the transactions, their accounts and groups (Schema.sql).
+            Return "TransactionSearch"
         End Get
     End Property
 
     Public Overrides ReadOnly Property TableSchema() As String
         Get
-            Return ""
+            Return "dbo"
         End Get
     End Property
 
