@@ -37,6 +37,18 @@ Module Program
         taxCodes.TaxDescription = "Goods and services tax"
         taxCodes.TaxPercent = 10
         taxCodes.Save()
+
+        Dim expense As New TransactionBO
+        expense.NewRow()
+        expense.RecordType = BusinessSettings.RecordCodeExpense
+        expense.TransactionDate = Today
+        expense.AccountGroup = "3"
+        expense.AccountCode = "FUEL"
+        expense.TaxCode = "GST"
+        expense.GrossAmt = 110
+        expense.Save()
+        Console.WriteLine($"Expense {expense.TransactionID}: gross {expense.GrossAmt}, tax {expense.TaxAmt}, " &
+                          $"business {expense.GrossAmtBusiness}/{expense.TaxAmtBusiness}, private {expense.GrossAmtPrivate}/{expense.TaxAmtPrivate}")
     End Sub
 
 End Module
