@@ -2040,8 +2040,8 @@ Public Class ActivityStatementBO
         If databaseType = DatabaseTypes.MicrofourStrataframe Then
             ' Lodged IS NULL matches only rows that have never had Lodged set. A row with Lodged =
             ' False is not selected.
-            strSQL = "SELECT * FROM [ActivityStatement] WHERE Lodged IS NULL AND PeriodEnd < " & SqlDateString(transactionDate, databaseType) _
-                & " AND PeriodStart > " & SqlDateString(transactionDate, databaseType)
+            strSQL = "SELECT * FROM [ActivityStatement] WHERE Lodged IS NULL AND PeriodEnd >= " & SqlDateString(transactionDate, databaseType) _
+                & " AND PeriodStart <= " & SqlDateString(transactionDate, databaseType)
         End If
         FillDataTable(strSQL)
     End Sub
@@ -2064,11 +2064,11 @@ Public Class ActivityStatementBO
     Public Sub FillGstValuesForCurrentPeriod()
         Dim databaseType As DatabaseTypes = BusinessSettings.DatabaseType
         Dim strSQL As String
-        ' The outer SELECT reads A's columns by name. UNION matches columns by position and takes
-        ' their names from the first branch, so every branch must keep the same eight columns in
-        ' the same order: G1, G2, G3, G4, G10, G11, G13, G14. Aliases written in later branches do
-        ' not rename anything.
-        strSQL = "SELECT A.G1 AS G1, A.G2 AS G2, A.G3 AS G3, A.G4 AS G4, A.G10 AS G10, A.G11 AS G11, A.G13 AS G13, A.G14 AS G14 FROM ("
+        ' The outer SELECT adds up A's columns by name, so each box is the total of its branches.
+        ' UNION matches columns by position and takes their names from the first branch, so every
+        ' branch must keep the same eight columns in the same order: G1, G2, G3, G4, G10, G11, G13,
+        ' G14. Aliases written in later branches do not rename anything.
+        strSQL = "SELECT Sum(A.G1) AS G1, Sum(A.G2) AS G2, Sum(A.G3) AS G3, Sum(A.G4) AS G4, Sum(A.G10) AS G10, Sum(A.G11) AS G11, Sum(A.G13) AS G13, Sum(A.G14) AS G14 FROM ("
         ' This is the G1 branch. It sums income records whose tax code is not flagged TaxFree and
         ' is not the exclusion code. Only this branch also limits transactions to those dated on
         ' or before z.PeriodEnd. x.TaxFree <> 1 evaluates to unknown when TaxFree is NULL, so such
@@ -2152,8 +2152,8 @@ Public Class ActivityStatementBO
         ' read from cmd's current row.
         Dim cmd As New ActivityStatementBO
         cmd.FillDataTable(strSQL)
-        ' A Sum over no matching transactions yields NULL rather than 0, so a box copied in this
-        ' branch can become Nothing. That Nothing then carries through CalculateAmounts.
+        ' A branch's Sum over no matching transactions yields NULL, but the outer Sum skips it and
+        ' the other branches give that box a literal 0, so every box copied here holds a number.
         If cmd.Count > 0 Then
             Me.G1 = cmd.G1
             Me.G2 = cmd.G2
@@ -2207,7 +2207,7 @@ Public Class ActivityStatementBO
         ' Fix truncates toward zero before CInt, so no rounding takes place. For example, G8 =
         ' 1105 gives 1105 / 11 = 100.45, stored as 100, and G8 = -1105 gives -100, not -101. G9
         ' therefore holds a whole number even though the column is Double.
-        Me.G9 = CInt(Fix(Me.G8 / 11))
+        Me.G9 = If(Me.G8.HasValue, CInt(Fix(Me.G8.Value / 11)), New Double?)
         ' Worked example for the purchases side: with G10 = 0, G11 = 5500, G13 = 0, G14 = 0, G15 =
         ' 0 and G18 = 0, the results are G12 = 5500, G16 = 0, G17 = 5500, G19 = 5500 and G20 =
         ' 500.
@@ -2220,7 +2220,7 @@ Public Class ActivityStatementBO
         Me.G19 = Me.G17 + Me.G18
         ' Uses the same truncation as G9. G19 = 440 gives 40, and G19 = 450 gives 40.9, which is
         ' truncated to 40.
-        Me.G20 = CInt(Fix(Me.G19 / 11))
+        Me.G20 = If(Me.G19.HasValue, CInt(Fix(Me.G19.Value / 11)), New Double?)
     End Sub
 
 #Region "Business Logic"

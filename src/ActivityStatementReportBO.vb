@@ -93,15 +93,16 @@ Partial Public Class ActivityStatementReportBO
     End Sub
 
     ''' <summary>
-    ''' Loads every row of the table with no filter. ABN, ACN, CompanyName and CurrentTaxYear are
-    ''' not selected, so reading those properties needs a fill that returns those columns.
+    ''' Loads the report's rows: the statements of the saved period selection, each with the
+    ''' header columns that ABN, ACN, CompanyName and CurrentTaxYear read.
     ''' </summary>
     Public Sub FillBySelectedPeriod()
         Dim selectStatement As String = "SELECT PeriodOption, PeriodStart, PeriodEnd, Lodged, "
         selectStatement &= "G1, G2, G3, G4, G5, G6, G7, G8, G9, G10, "
-        selectStatement &= "G11, G12, G13, G14, G15, G16, G17, G18, G19, G20 "
-        ' Every fragment ends in a space so the joined parts stay apart, as in "G10, G11" and "G20
-        ' FROM". Drop one and the statement breaks.
+        selectStatement &= "G11, G12, G13, G14, G15, G16, G17, G18, G19, G20, "
+        selectStatement &= "CompanyName, ABN, ACN, CurrentTaxYear "
+        ' Every fragment ends in a space so the joined parts stay apart, as in "G10, G11" and
+        ' "CurrentTaxYear FROM". Drop one and the statement breaks.
         selectStatement &= "FROM dbo.tmp_ActivityStatementReport sr "
 
         FillDataTable(selectStatement)
