@@ -158,11 +158,11 @@ Public Class UserSettingsBO
 
     ''' <summary>
     ''' This object is stored in an XML file rather than a database table. Every Save overload
-    ''' goes through SaveToXml.
+    ''' goes through SaveToXml; only the defaults of a first run are read from the database.
     ''' </summary>
     Public Overrides ReadOnly Property Database() As String
         Get
-            Return ""
+            Return "FenlaBex"
         End Get
     End Property
 
@@ -174,13 +174,13 @@ Public Class UserSettingsBO
 
     Public Overrides ReadOnly Property TableName() As String
         Get
-            Return ""
+            Return "UserSettings"
         End Get
     End Property
 
     Public Overrides ReadOnly Property TableSchema() As String
         Get
-            Return ""
+            Return "dbo"
         End Get
     End Property
 
