@@ -1250,7 +1250,7 @@ DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), Browsab
 BusinessFieldDisplayInEditor()>
 	Public ReadOnly Property PeriodYearDisplay() As String
 		Get
-			Return Format(PeriodStart, "d Mmm yy") + " - " + Format(PeriodEnd, "d Mmm yy")
+			Return Format(PeriodStart, "d MMM yy") + " - " + Format(PeriodEnd, "d MMM yy")
 		End Get
 
 
