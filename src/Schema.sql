@@ -192,8 +192,10 @@ CREATE TABLE [Periods] (
 
 CREATE VIEW [TransactionBO] AS SELECT * FROM [Transaction];
 
+-- A split transaction's amount is that of its lines: the transaction that has lines is left out.
 CREATE VIEW [Transactions] AS
-SELECT t.*, t.[GrossAmt] AS [Amount], t.[RecordType] AS [RecordCode] FROM [Transaction] t;
+SELECT t.*, t.[GrossAmt] AS [Amount], t.[RecordType] AS [RecordCode] FROM [Transaction] t
+WHERE NOT EXISTS (SELECT 1 FROM [Transaction] c WHERE c.[ParentId] = t.[TransactionID]);
 
 -- A code with no rate is tax free.
 CREATE VIEW [TaxCodes] AS

@@ -8,6 +8,76 @@ Public Class ActivityStatementTests
         statements.PeriodEnd = periodEnd
     End Sub
 
+    ''' <summary>The program's setup data that no business object writes: a Periods row for each day of a period.</summary>
+    Friend Shared Sub AddPeriod(ByVal firstDay As Date, ByVal lastDay As Date, ByVal paymentFrom As Date, ByVal paymentTo As Date)
+        Dim connection = Environment.GetEnvironmentVariable("FENLABEX_CONNECTION")
+        Using cn As New MySqlConnector.MySqlConnection(If(String.IsNullOrEmpty(connection), MicroFour.StrataFrame.Business.BusinessLayer.DefaultConnection, connection))
+            cn.Open()
+            For offset = 0 To CInt((lastDay - firstDay).TotalDays)
+                Using cmd As New MySqlConnector.MySqlCommand("INSERT INTO dbo.[Periods] ([PeriodKey], [PeriodEnd], [PaymentFrom], [PaymentTo]) VALUES (@day, @end, @from, @to)", cn)
+                    cmd.Parameters.AddWithValue("@day", firstDay.AddDays(offset))
+                    cmd.Parameters.AddWithValue("@end", lastDay)
+                    cmd.Parameters.AddWithValue("@from", paymentFrom)
+                    cmd.Parameters.AddWithValue("@to", paymentTo)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>The tax codes GST (10 %), tax free, input taxed and exclusion (0 %), through TaxCodeBO.</summary>
+    Friend Shared Sub SaveTaxCodes()
+        Dim codes As New TaxCodeBO
+        For Each code In {"GST", BusinessSettings.TaxFreeTaxCode, BusinessSettings.InputTaxCode, BusinessSettings.ExclusionTaxCode}
+            codes.NewRow()
+            codes.TaxCode = code
+            codes.TaxDescription = code
+            codes.TaxPercent = If(code = "GST", 10, 0)
+        Next
+        Assert.Equal(MicroFour.StrataFrame.Data.SaveUndoResult.Success, codes.Save())
+    End Sub
+
+    Friend Shared Function NewTransaction(ByVal transactions As TransactionBO, ByVal recordType As String, ByVal day As Date, ByVal taxCode As String, ByVal gross As Double) As TransactionBO
+        transactions.NewRow()
+        transactions.RecordType = recordType
+        transactions.TransactionDate = day
+        transactions.AccountGroup = If(recordType = BusinessSettings.RecordCodeIncome, "1", "3")
+        transactions.AccountCode = If(recordType = BusinessSettings.RecordCodeIncome, "SALES", "FEED")
+        transactions.TaxCode = taxCode
+        transactions.GrossAmt = gross
+        Return transactions
+    End Function
+
+    <Fact>
+    Public Sub StatementSumsTheTransactionsOfThePeriodDueNowAndSaves()
+        ' The last period, whose statement is due now, and the one before it.
+        AddPeriod(Today.AddDays(-40), Today.AddDays(-11), Today.AddDays(-10), Today.AddDays(10))
+        AddPeriod(Today.AddDays(-70), Today.AddDays(-41), Today.AddDays(-40), Today.AddDays(-11))
+        SaveTaxCodes()
+        Dim transactions As New TransactionBO
+        Dim day = Today.AddDays(-20)
+        NewTransaction(transactions, BusinessSettings.RecordCodeIncome, day, "GST", 1100)
+        NewTransaction(transactions, BusinessSettings.RecordCodeIncome, day, BusinessSettings.TaxFreeTaxCode, 500)
+        NewTransaction(transactions, BusinessSettings.RecordCodeExpense, day, BusinessSettings.InputTaxCode, 550)
+        NewTransaction(transactions, BusinessSettings.RecordCodeExpense, day, "GST", 220)
+        NewTransaction(transactions, BusinessSettings.RecordCodeIncome, Today.AddDays(-50), "GST", 2200)
+        Assert.Equal(MicroFour.StrataFrame.Data.SaveUndoResult.Success, transactions.Save())
+
+        Dim statement As New ActivityStatementBO
+        AddStatement(statement, PeriodBO.FenlaBexPeriodTypes.Month, Today.AddDays(-40), Today.AddDays(-11))
+        statement.FillGstValuesForCurrentPeriod()
+        ' What the branches give: G1 and G2 the GST income, G11 the input-taxed expense; the
+        ' tax-free income and the GST expense fall in no branch.
+        Assert.Equal(New Double?() {1100, 1100, 0, 0, 0, 550, 0, 0}, {statement.G1, statement.G2, statement.G3, statement.G4, statement.G10, statement.G11, statement.G13, statement.G14})
+        Assert.Equal(New Double?() {1100, 0, 0, 0, 550, 0, 550, 550, 50}, {statement.G5, statement.G6, statement.G8, statement.G9, statement.G12, statement.G16, statement.G17, statement.G19, statement.G20})
+        Assert.Equal(50, statement.PaymentOrRefundAmount)
+        Assert.Equal(MicroFour.StrataFrame.Data.SaveUndoResult.Success, statement.Save())
+
+        Dim back As New ActivityStatementBO
+        back.FillByPeriod(PeriodBO.FenlaBexPeriodTypes.Month, Today.AddDays(-40), Today.AddDays(-11))
+        Assert.Equal(New Double?() {1100, 550, 50}, {back.G1, back.G11, back.G20})
+    End Sub
+
     <Fact>
     Public Sub DerivedBoxesFollowTheEnteredOnesAndSayWhatIsOwed()
         Dim statement As New ActivityStatementBO
@@ -108,6 +178,84 @@ Public Class ActivityStatementFillTests
         statements.FillForCurrentPeriod()
         Assert.Equal(1, statements.Count)
         Assert.Equal(CShort(PeriodBO.FenlaBexPeriodTypes.Quarter), statements.PeriodOption)
+    End Sub
+
+End Class
+
+''' <summary>How the branches of FillGstValuesForCurrentPeriod add up, on a schema of their own.</summary>
+Public Class ActivityStatementBranchTests
+    Implements IClassFixture(Of DatabaseFixture)
+
+    <Fact>
+    Public Sub EachBoxIsTheTotalOfItsBranchesAndASplitCountsOnlyItsLines()
+        ActivityStatementTests.AddPeriod(Today.AddDays(-40), Today.AddDays(-11), Today.AddDays(-10), Today.AddDays(10))
+        ActivityStatementTests.SaveTaxCodes()
+        Dim day = Today.AddDays(-20)
+        Dim transactions As New TransactionBO
+        ActivityStatementTests.NewTransaction(transactions, BusinessSettings.RecordCodeIncome, day, BusinessSettings.ExclusionTaxCode, 200)
+        ActivityStatementTests.NewTransaction(transactions, BusinessSettings.RecordCodeExpense, day, BusinessSettings.ExclusionTaxCode, 440)
+        ActivityStatementTests.NewTransaction(transactions, BusinessSettings.RecordCodeExpense, day, BusinessSettings.InputTaxCode, 550)
+        ActivityStatementTests.NewTransaction(transactions, BusinessSettings.RecordCodeExpense, day, BusinessSettings.TaxFreeTaxCode, 330)
+        Assert.Equal(MicroFour.StrataFrame.Data.SaveUndoResult.Success, transactions.Save())
+
+        Dim statement As New ActivityStatementBO
+        ActivityStatementTests.AddStatement(statement, PeriodBO.FenlaBexPeriodTypes.Month, Today.AddDays(-40), Today.AddDays(-11))
+        statement.FillGstValuesForCurrentPeriod()
+        ' G11 adds its two branches; G3's two branches, and G14's two, give one same row, kept once.
+        Assert.Equal(New Double?() {0, 0, 200, 0, 0, 880, 0, 440}, {statement.G1, statement.G2, statement.G3, statement.G4, statement.G10, statement.G11, statement.G13, statement.G14})
+
+        ' A split expense of 300 (the split account gives it the exclusion code) with input-taxed lines.
+        Dim parent = ActivityStatementTests.NewTransaction(New TransactionBO, BusinessSettings.RecordCodeExpense, day, "", 0)
+        parent.AccountCode = BusinessSettings.SplitTransactionCode
+        parent.GrossAmt = 300
+        Assert.Equal(MicroFour.StrataFrame.Data.SaveUndoResult.Success, parent.Save())
+        Dim lines As New TransactionSplitBO
+        For Each amount In {100.0, 200.0}
+            lines.NewRow()
+            lines.ParentId = parent.TransactionID
+            lines.RecordType = BusinessSettings.RecordCodeExpense
+            lines.TransactionDate = day
+            lines.TaxCode = BusinessSettings.InputTaxCode
+            lines.GrossAmt = amount
+        Next
+        Assert.Equal(MicroFour.StrataFrame.Data.SaveUndoResult.Success, lines.Save())
+        statement.FillGstValuesForCurrentPeriod()
+        Assert.Equal(New Double?() {1180, 440}, {statement.G11, statement.G14})
+    End Sub
+
+End Class
+
+''' <summary>Job 22, on a schema of its own.</summary>
+Public Class ActivityStatementReportTests
+    Implements IClassFixture(Of DatabaseFixture)
+
+    <Fact>
+    Public Sub ReportHoldsTheSelectedPeriodsStatementWithTheCompanyHeader()
+        Dim company As New SettingsBO
+        company.NewRow()
+        company.ID = 1
+        company.CompanyName = "Hill Station Pty Ltd"
+        company.ABN = "12 345 678 901"
+        Assert.Equal(MicroFour.StrataFrame.Data.SaveUndoResult.Success, company.Save())
+        Dim statements As New ActivityStatementBO
+        ActivityStatementTests.AddStatement(statements, PeriodBO.FenlaBexPeriodTypes.Quarter, #1/1/2024#, #3/31/2024#)
+        statements.G7 = 1100
+        ActivityStatementTests.AddStatement(statements, PeriodBO.FenlaBexPeriodTypes.Quarter, #4/1/2024#, #6/30/2024#)
+        Assert.Equal(MicroFour.StrataFrame.Data.SaveUndoResult.Success, statements.Save())
+        Dim selection As New SelectionBO
+        selection.FillAll()
+        selection.PeriodOption = PeriodBO.FenlaBexPeriodTypes.Quarter
+        selection.CurrentTaxYear = 2024S
+        selection.PeriodQuarterNumber = 3S
+        Assert.Equal(MicroFour.StrataFrame.Data.SaveUndoResult.Success, selection.Save())
+
+        Dim report As New ActivityStatementReportBO
+        report.FillBySelectedPeriod()
+        Assert.Equal(1, report.Count)
+        Assert.Equal(#1/1/2024#, report.PeriodStart)
+        Assert.Equal(1100.0, report.G8)
+        Assert.Equal({"Hill Station Pty Ltd", "12 345 678 901", ""}, {report.CompanyName, report.ABN, report.ACN})
+        Assert.Equal(2024L, report.CurrentTaxYear)
     End Sub
 
 End Class
