@@ -3,9 +3,11 @@ Imports System.IO
 Public Class SettingsTests
     Implements IClassFixture(Of DatabaseFixture)
 
-    ''' <summary>Points the user's preferences file at a new folder of the test's own.</summary>
+    ''' <summary>Points the user's preferences file at an emptied folder of the tests' own.</summary>
     Private Shared Sub UseNewAppDataFolder()
-        Environment.SetEnvironmentVariable("FENLABEX_APPDATA", Path.Combine(Path.GetTempPath(), "fenlabex-tests", Guid.NewGuid().ToString("N")))
+        Dim folder = Path.Combine(Path.GetTempPath(), "fenlabex-tests-appdata")
+        If Directory.Exists(folder) Then Directory.Delete(folder, True)
+        Environment.SetEnvironmentVariable("FENLABEX_APPDATA", folder)
     End Sub
 
     <Fact>
