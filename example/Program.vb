@@ -4,6 +4,25 @@
 Module Program
 
     Sub Main()
+        Dim company As New SettingsBO
+        company.FillAll()
+        If company.Count = 0 Then
+            company.NewRow()
+            company.ID = 1
+        End If
+        company.CompanyName = "Hill Station Pty Ltd"
+        company.ABN = "12 345 678 901"
+        company.Save()
+        UserSettings.LoadAllSettings()
+        Console.WriteLine($"Company: {UserSettings.CompanyName}, ABN {UserSettings.ABN}")
+
+        Dim preferences As New UserSettingsBO
+        preferences.FillFromXml()
+        preferences.UseAccountNames = True
+        preferences.Save()
+        UserSettings.LoadUserSettings()
+        Console.WriteLine($"Preferences ({FenlaBex.Base.AppSettings.UserSettingsFilePath}): use account names {UserSettings.UseAccountNames}, backup on exit {UserSettings.BackupOnExit}")
+
         Dim customers As New CustomerBO
         customers.NewRow()
         customers.CustomerName = "Hill Station"
@@ -49,6 +68,38 @@ Module Program
         expense.Save()
         Console.WriteLine($"Expense {expense.TransactionID}: gross {expense.GrossAmt}, tax {expense.TaxAmt}, " &
                           $"business {expense.GrossAmtBusiness}/{expense.TaxAmtBusiness}, private {expense.GrossAmtPrivate}/{expense.TaxAmtPrivate}")
+
+        Dim selection As New SelectionBO
+        selection.FillAll()
+        selection.PeriodOption = PeriodBO.FenlaBexPeriodTypes.Month
+        selection.CurrentTaxYear = CShort(SelectionBO.GetTaxYearFromDate(Today))
+        selection.PeriodMonthNumber = CShort(Today.Month)
+        selection.Save()
+        Console.WriteLine($"Period selection: {selection.PeriodYearDisplay}")
+
+        ' The program's setup data: today's period, whose activity statement is due now.
+        Using cn As New MySqlConnector.MySqlConnection(If(Environment.GetEnvironmentVariable("FENLABEX_CONNECTION"), MicroFour.StrataFrame.Business.BusinessLayer.DefaultConnection)),
+              cmd As New MySqlConnector.MySqlCommand("INSERT INTO dbo.[Periods] ([PeriodKey], [PeriodEnd], [PaymentFrom], [PaymentTo]) VALUES (@day, @day, @from, @to)", cn)
+            cmd.Parameters.AddWithValue("@day", Today)
+            cmd.Parameters.AddWithValue("@from", Today.AddDays(-1))
+            cmd.Parameters.AddWithValue("@to", Today.AddDays(28))
+            cn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim income As New TransactionBO
+        income.NewRow()
+        income.RecordType = BusinessSettings.RecordCodeIncome
+        income.TransactionDate = Today
+        income.AccountGroup = "1"
+        income.AccountCode = "WOOL"
+        income.TaxCode = "GST"
+        income.GrossAmt = 1100
+        income.Save()
+        Dim statement As New ActivityStatementBO
+        statement.NewRow()
+        statement.FillGstValuesForCurrentPeriod()
+        Console.WriteLine($"Activity statement: G1 {statement.G1}, G2 {statement.G2}, G9 {statement.G9}, G11 {statement.G11}, G20 {statement.G20}, " &
+                          $"{If(statement.G9GreaterThanG20, "to pay", "refund")} {statement.PaymentOrRefundAmount}")
     End Sub
 
 End Module
