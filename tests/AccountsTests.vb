@@ -3,7 +3,7 @@ Imports MicroFour.StrataFrame.Data
 Public Class AccountsTests
     Implements IClassFixture(Of DatabaseFixture)
 
-    Private Shared Function Column(ByVal bo As MicroFour.StrataFrame.Business.BusinessLayer, ByVal name As String) As String()
+    Friend Shared Function Column(ByVal bo As MicroFour.StrataFrame.Business.BusinessLayer, ByVal name As String) As String()
         Return bo.CurrentView.Cast(Of DataRowView).Select(Function(r) CStr(r(name))).ToArray()
     End Function
 

@@ -3,10 +3,6 @@ Imports MicroFour.StrataFrame.Data
 Public Class CodesTests
     Implements IClassFixture(Of DatabaseFixture)
 
-    Private Shared Function Column(ByVal bo As MicroFour.StrataFrame.Business.BusinessLayer, ByVal name As String) As String()
-        Return bo.CurrentView.Cast(Of DataRowView).Select(Function(r) CStr(r(name))).ToArray()
-    End Function
-
     <Fact>
     Public Sub TaxCodesSaveAndFillBackUnderBothNames()
         Dim codes As New TaxCodeBO
@@ -24,7 +20,7 @@ Public Class CodesTests
 
         Dim back As New TaxCodeBO
         back.FillAll()
-        Assert.Equal({"FRE", "GST"}, Column(back, "TaxCode"))
+        Assert.Equal({"FRE", "GST"}, AccountsTests.Column(back, "TaxCode"))
         Assert.True(back.SeekToPrimaryKey("GST"))
         Assert.Equal(10.0F, back.TaxPercent)
 
@@ -69,7 +65,7 @@ Public Class CodesTests
 
         Dim back As New TaxYearBO
         back.FillAll()
-        Assert.Equal({"2025", "2024"}, Column(back, "TaxYear"))
+        Assert.Equal({"2025", "2024"}, AccountsTests.Column(back, "TaxYear"))
         back.MoveNext()
         Assert.Equal("2023/2024", back.TaxYearDesc)
         Assert.Equal(New Date(2023, 7, 1), back.StartDate.Value)
@@ -80,10 +76,10 @@ Public Class CodesTests
     Public Sub PeriodsFillByType()
         Dim periods As New PeriodBO
         periods.FillByPeriodType(PeriodBO.FenlaBexPeriodTypes.Quarter)
-        Assert.Equal({"1", "2", "3", "4"}, Column(periods, "PeriodNumber"))
-        Assert.All(Column(periods, "PeriodName"), Sub(n) Assert.StartsWith("Quarter", n))
+        Assert.Equal({"1", "2", "3", "4"}, AccountsTests.Column(periods, "PeriodNumber"))
+        Assert.All(AccountsTests.Column(periods, "PeriodName"), Sub(n) Assert.StartsWith("Quarter", n))
         periods.FillWithMonth()
-        Assert.Equal(Enumerable.Range(1, 12).Select(Function(n) n.ToString), Column(periods, "PeriodNumber"))
+        Assert.Equal(Enumerable.Range(1, 12).Select(Function(n) n.ToString), AccountsTests.Column(periods, "PeriodNumber"))
         periods.FillByPeriodType(PeriodBO.FenlaBexPeriodTypes.Year)
         Assert.Equal(1, periods.Count)
     End Sub
