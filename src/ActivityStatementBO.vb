@@ -2064,7 +2064,9 @@ Public Class ActivityStatementBO
     Public Sub FillGstValuesForCurrentPeriod()
         Dim databaseType As DatabaseTypes = BusinessSettings.DatabaseType
         Dim strSQL As String
-        ' The outer SELECT adds up A's columns by name, so each box is the total of its branches.
+        ' The outer SELECT adds up A's columns by name, so each box is the total of the branch rows
+        ' left in A: the repeated G3 and G14 branches count once, and the tax-free G11 branch,
+        ' joined with UNION ALL, is added even when it equals the input-taxed one.
         ' UNION matches columns by position and takes their names from the first branch, so every
         ' branch must keep the same eight columns in the same order: G1, G2, G3, G4, G10, G11, G13,
         ' G14. Aliases written in later branches do not rename anything.
@@ -2136,9 +2138,9 @@ Public Class ActivityStatementBO
               "WHERE TaxCode = " & Quotes(BusinessSettings.InputTaxCode, databaseType) & " AND " & _
               "(CURRENT_TIMESTAMP BETWEEN z.PaymentFrom AND z.PaymentTo) AND " & _
               "TaxCode <> " & Quotes(BusinessSettings.ExclusionTaxCode, databaseType) & " AND y.RecordType = " & Quotes(BusinessSettings.RecordCodeExpense, databaseType) & " "
-        strSQL &= "UNION "
+        strSQL &= "UNION ALL "
         ' This is a second G11 branch. It sums expense records that carry the tax-free tax code,
-        ' in a row of its own.
+        ' in a row of its own that UNION ALL keeps even when it matches the first G11 row.
         strSQL = strSQL & "SELECT " & _
               "0 as G1, 0 as G2, 0 as G3, 0 as G4, 0 as G10, Sum(Transactions.Amount) as G11, 0 as G13, 0 as G14 " & _
               "FROM ((Transactions INNER JOIN TaxCodes x ON Transactions.TaxCode = x.Code AND x.Deleted IS NULL) INNER JOIN RecordCodes y " & _
@@ -2154,6 +2156,7 @@ Public Class ActivityStatementBO
         cmd.FillDataTable(strSQL)
         ' A branch's Sum over no matching transactions yields NULL, but the outer Sum skips it and
         ' the other branches give that box a literal 0, so every box copied here holds a number.
+        ' G11 holds the input-taxed and the tax-free purchases together.
         If cmd.Count > 0 Then
             Me.G1 = cmd.G1
             Me.G2 = cmd.G2

@@ -113,23 +113,9 @@ Partial Public Class TransactionBO
       AccountCodeControl.FieldName = "AccountCode"
       
       AccountCodeControl.FieldType = SqlDbType.Variant
-      
-      
-      
-      
-      
-      
-      
-      
-      
-      
-      
       RecordTypeControl.FieldName = "RecordType"
       
       RecordTypeControl.FieldType = SqlDbType.Text
-      
-      
-      
       
        ' Only the controls in this array are checked. A control created above but left out of the
        ' array has no effect, and columns absent here, such as ParentId, may stay null.

@@ -48,7 +48,7 @@ Partial Public Class TransactionDetailsReportBO
 #Region "Public Code"
     ''' <summary>
     ''' Defaults to All, which adds no record-type condition. Every other type maps to a record code
-    ''' from BusinessSettings, quoted through dQuote.
+    ''' from BusinessSettings, quoted through dQuote. Only transactions dated in the saved period selection are read.
     ''' </summary>
     Public Overloads Sub FillByTypeIncludingSelection(Optional ByVal recordType As TransactionBO.FenlaBexTransactionTypes = TransactionBO.FenlaBexTransactionTypes.All)
         Dim sqlstring As String = ""
@@ -66,10 +66,10 @@ Partial Public Class TransactionDetailsReportBO
             End Select
             recordTypeFilter = " WHERE RecordType = " & recordTypeFilter
         Else
-            recordTypeFilter = ""
+            recordTypeFilter = " WHERE 1 = 1"
         End If
 
-        sqlstring = sqlstring & recordTypeFilter
+        sqlstring = sqlstring & recordTypeFilter & BusinessSettings.TransactionSelectionClause
         Try
             Me.FillDataTable(sqlstring) 'Dump everything that we just fetched.
         Catch ex As Exception

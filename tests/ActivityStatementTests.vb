@@ -195,14 +195,14 @@ Public Class ActivityStatementBranchTests
         ActivityStatementTests.NewTransaction(transactions, BusinessSettings.RecordCodeIncome, day, BusinessSettings.ExclusionTaxCode, 200)
         ActivityStatementTests.NewTransaction(transactions, BusinessSettings.RecordCodeExpense, day, BusinessSettings.ExclusionTaxCode, 440)
         ActivityStatementTests.NewTransaction(transactions, BusinessSettings.RecordCodeExpense, day, BusinessSettings.InputTaxCode, 550)
-        ActivityStatementTests.NewTransaction(transactions, BusinessSettings.RecordCodeExpense, day, BusinessSettings.TaxFreeTaxCode, 330)
+        ActivityStatementTests.NewTransaction(transactions, BusinessSettings.RecordCodeExpense, day, BusinessSettings.TaxFreeTaxCode, 550)
         Assert.Equal(MicroFour.StrataFrame.Data.SaveUndoResult.Success, transactions.Save())
 
         Dim statement As New ActivityStatementBO
         ActivityStatementTests.AddStatement(statement, PeriodBO.FenlaBexPeriodTypes.Month, Today.AddDays(-40), Today.AddDays(-11))
         statement.FillGstValuesForCurrentPeriod()
-        ' G11 adds its two branches; G3's two branches, and G14's two, give one same row, kept once.
-        Assert.Equal(New Double?() {0, 0, 200, 0, 0, 880, 0, 440}, {statement.G1, statement.G2, statement.G3, statement.G4, statement.G10, statement.G11, statement.G13, statement.G14})
+        ' G11 adds its two branches, even when their totals are equal; G3's two branches, and G14's two, give one same row, kept once.
+        Assert.Equal(New Double?() {0, 0, 200, 0, 0, 1100, 0, 440}, {statement.G1, statement.G2, statement.G3, statement.G4, statement.G10, statement.G11, statement.G13, statement.G14})
 
         ' A split expense of 300 (the split account gives it the exclusion code) with input-taxed lines.
         Dim parent = ActivityStatementTests.NewTransaction(New TransactionBO, BusinessSettings.RecordCodeExpense, day, "", 0)
@@ -220,7 +220,7 @@ Public Class ActivityStatementBranchTests
         Next
         Assert.Equal(MicroFour.StrataFrame.Data.SaveUndoResult.Success, lines.Save())
         statement.FillGstValuesForCurrentPeriod()
-        Assert.Equal(New Double?() {1180, 440}, {statement.G11, statement.G14})
+        Assert.Equal(New Double?() {1400, 440}, {statement.G11, statement.G14})
     End Sub
 
 End Class

@@ -4,6 +4,7 @@ Public Class RecordsTests
     <Fact>
     Public Sub CustomersSaveAndFillBackAndASecondSaveUpdates()
         Dim customers As New CustomerBO
+        customers.FillDataTable("")
         customers.NewRow()
         customers.CustomerName = "Bob's Farm"
         customers.City = "Dubbo"

@@ -47,13 +47,23 @@ Public Class SettingsTests
         prefs.UseAccountNames = True
         prefs.BackupOnExit = True
         Assert.Equal(MicroFour.StrataFrame.Data.SaveUndoResult.Success, prefs.Save())
-        Assert.Equal(1, prefs.Count)
+        Assert.Equal((1, False), (prefs.Count, prefs.IsDirty))
+        Assert.True(prefs.UseAccountNames)
+        prefs.UseAccountNames = False
+        prefs.RejectChanges()
         Assert.True(prefs.UseAccountNames)
 
         UserSettings.LoadUserSettings()
         Assert.True(UserSettings.UseAccountNames)
         Assert.True(UserSettings.BackupOnExit)
         Assert.False(UserSettings.InvoiceMsgDisable)
+
+        ' A write that fails (a folder stands at the file's path) returns the row to the file's values.
+        File.Delete(FenlaBex.Base.AppSettings.UserSettingsFilePath)
+        Directory.CreateDirectory(FenlaBex.Base.AppSettings.UserSettingsFilePath)
+        prefs.UseAccountNames = False
+        Assert.Equal(MicroFour.StrataFrame.Data.SaveUndoResult.Fail, prefs.Save())
+        Assert.Equal((1, True), (prefs.Count, prefs.UseAccountNames))
     End Sub
 
     <Fact>

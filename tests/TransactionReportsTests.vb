@@ -61,8 +61,23 @@ Public Class TransactionDetailsReportTests
     Implements IClassFixture(Of DatabaseFixture)
 
     <Fact>
-    Public Sub ReportGivesOneTypeOrAll()
+    Public Sub ReportGivesOneTypeOrAllOfTheSavedSelection()
         SaveTransactions(("I", "FUEL", 330), ("O", "FUEL", 110), ("O", "FEED", 220))
+        Dim selection As New SelectionBO
+        selection.FillAll()
+        selection.PeriodOption = PeriodBO.FenlaBexPeriodTypes.Month
+        selection.CurrentTaxYear = 2024
+        selection.PeriodMonthNumber = 8
+        Assert.Equal(SaveUndoResult.Success, selection.Save())
+        ' An expense of September, outside the selected August, is left out.
+        Dim outside As New TransactionBO
+        outside.NewRow()
+        outside.RecordType = "O"
+        outside.TransactionDate = #9/1/2023#
+        outside.AccountGroup = "3"
+        outside.AccountCode = "FUEL"
+        outside.GrossAmt = 55
+        Assert.Equal(SaveUndoResult.Success, outside.Save())
         Dim report As New TransactionDetailsReportBO
         report.FillByTypeIncludingSelection(TransactionBO.FenlaBexTransactionTypes.Expense)
         Assert.Equal(2, report.Count)

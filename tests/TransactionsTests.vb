@@ -117,6 +117,7 @@ Public Class TransactionsTests
         list.FillByRecordType(TransactionBO.FenlaBexTransactionTypes.Expense)
         Assert.Equal(#3/20/2024#, list.TransactionDate.Value)
         Assert.Equal(1, list.Count)
+        Dim id = list.TransactionID
         list.FillByRecordType(TransactionBO.FenlaBexTransactionTypes.All)
         Assert.Equal(0, list.Count)
         list.FillByMaxTransactionDate(TransactionBO.FenlaBexTransactionTypes.Expense)
@@ -137,6 +138,15 @@ Public Class TransactionsTests
         Assert.Equal(4, list.Count)
         list.FillByTypeIncludingSelection(TransactionBO.FenlaBexTransactionTypes.Income)
         Assert.Equal(220.0, Assert.Single(list.CurrentDataTable.Rows.Cast(Of DataRow)).Item("GrossAmt"))
+
+        ' A listed transaction is edited and saved; the amounts the list did not read stay.
+        list.FillByTypeIncludingSelection(TransactionBO.FenlaBexTransactionTypes.Expense)
+        Assert.True(list.SeekToPrimaryKey(id))
+        list.TransactionDesc = "edited"
+        Assert.Equal(SaveUndoResult.Success, list.Save())
+        list.FillByRecordParentId(Nothing)
+        Assert.True(list.SeekToPrimaryKey(id))
+        Assert.Equal(("edited", 80.0, 20.0, 100.0), (list.TransactionDesc, list.NetAmtBusiness.Value, list.NetAmtPrivate.Value, list.NetAmt.Value))
     End Sub
 
     <Fact>

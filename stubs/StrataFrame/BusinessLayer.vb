@@ -314,10 +314,11 @@ Namespace MicroFour.StrataFrame.Business
             _index = Math.Min(Math.Max(_index, 0), Count - 1)
         End Sub
 
-        ''' <summary>Replaces the object's rows with a copy of the given table's rows.</summary>
+        ''' <summary>Replaces the object's rows with a copy of the given table's rows, as unchanged rows.</summary>
         Public Sub CopyDataFrom(ByVal source As DataTable)
             Dim t = NewTable()
             t.Merge(source, False, MissingSchemaAction.Add)
+            t.AcceptChanges()
             SetTable(t)
         End Sub
 
@@ -462,6 +463,8 @@ Namespace MicroFour.StrataFrame.Business
             Using reader = cmd.ExecuteReader()
                 t.Load(reader)
             End Using
+            ' new rows keep key 0 until the database numbers them, so the key is not held unique
+            t.Constraints.Clear()
             t.AcceptChanges()
             SetTable(t)
         End Sub
@@ -524,7 +527,9 @@ Namespace MicroFour.StrataFrame.Business
                             ' the key that the database numbered (left out, or sent as 0 to an AUTO_INCREMENT column)
                             If keys.Length = 1 AndAlso cmd.LastInsertedId > 0 Then row(keys(0)) = cmd.LastInsertedId
                         Case DataRowState.Modified
-                            Dim cols = fields.Where(Function(f) PrimaryKeyIsUpdatable OrElse Not keys.Contains(f)).ToList()
+                            ' only the columns whose value the row changed, so columns a list did not load stay as they are
+                            Dim cols = fields.Where(Function(f) (PrimaryKeyIsUpdatable OrElse Not keys.Contains(f)) AndAlso Not row(f, DataRowVersion.Original).Equals(row(f))).ToList()
+                            If cols.Count = 0 Then Continue For
                             cmd.CommandText = "UPDATE " & QualifiedTableName & " SET " & String.Join(", ", cols.Select(Function(f, i) "[" & f & "] = @v" & i)) & " WHERE " & keyCondition
                             AddValues(cmd, row, cols)
                             cmd.ExecuteNonQuery()
