@@ -349,7 +349,7 @@ Public Class CustomerBO
       End If
     End Get
     Set(ByVal value As String)
-      If value IsNot [String].Empty Then
+      If value <> [String].Empty Then
         CurrentRow("ContactTitle") = value
       Else
         CurrentRow("ContactTitle") = DBNull.Value

@@ -241,7 +241,7 @@ Public Class DatabaseControlBO
 			End If
 		End Get
 		Set(ByVal Value As String)
-			If Value IsNot String.Empty Then
+			If Value <> String.Empty Then
 				Me.CurrentRow(DatabaseControlBOFieldNames.DatabaseVersionName.ToString) = Value
 			Else
 				Me.CurrentRow(DatabaseControlBOFieldNames.DatabaseVersionName.ToString) = System.DBNull.Value

@@ -525,7 +525,7 @@ Public Property Comment() As String
             ' An empty Comment is stored as DBNull instead of an empty string, and the getter
             ' turns DBNull back into String.Empty. The round trip "" -> DBNull -> "" therefore
             ' holds, and callers cannot tell a null Comment from an empty one.
-            If Not Value Is String.Empty Then
+            If Not Value = String.Empty Then
                 MyBase.CurrentRow("Comment") = Value
             Else
                 MyBase.CurrentRow("Comment") = DBNull.Value

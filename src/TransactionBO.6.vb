@@ -422,6 +422,7 @@ Partial Public Class TransactionBO
          t.FillByRecordParentId(pk)
          If t.Count > 0 Then
             retval = True
+            t.Dispose()
          Else
             t.Dispose()
          End If
@@ -435,6 +436,7 @@ Partial Public Class TransactionBO
          t.FillByRecordParentId(Me.TransactionID)
          If t.Count > 0 Then
             retval = True
+            t.Dispose()
          Else
             t.Dispose()
          End If

@@ -398,9 +398,7 @@ Public Class UserSettingsBO
 
             Return SaveUndoResult.Success
         Else
-            ' A failed write also discards the unsaved edits, so the row returns to its last
-            ' accepted values.
-            Me.RejectChanges()
+            ' A failed write keeps the unsaved edits, so the save can be tried again.
             Return SaveUndoResult.Fail
         End If
     End Function

@@ -58,12 +58,15 @@ Public Class SettingsTests
         Assert.True(UserSettings.BackupOnExit)
         Assert.False(UserSettings.InvoiceMsgDisable)
 
-        ' A write that fails (a folder stands at the file's path) returns the row to the file's values.
+        ' A write that fails (a folder stands at the file's path) keeps the edit, so the save can be retried.
         File.Delete(FenlaBex.Base.AppSettings.UserSettingsFilePath)
         Directory.CreateDirectory(FenlaBex.Base.AppSettings.UserSettingsFilePath)
         prefs.UseAccountNames = False
         Assert.Equal(MicroFour.StrataFrame.Data.SaveUndoResult.Fail, prefs.Save())
-        Assert.Equal((1, True), (prefs.Count, prefs.UseAccountNames))
+        Assert.Equal((1, False, True), (prefs.Count, prefs.UseAccountNames, prefs.IsDirty))
+        Directory.Delete(FenlaBex.Base.AppSettings.UserSettingsFilePath)
+        Assert.Equal(MicroFour.StrataFrame.Data.SaveUndoResult.Success, prefs.Save())
+        Assert.False(prefs.UseAccountNames)
     End Sub
 
     <Fact>
