@@ -422,10 +422,8 @@ Partial Public Class TransactionBO
          t.FillByRecordParentId(pk)
          If t.Count > 0 Then
             retval = True
-            t.Dispose()
-         Else
-            t.Dispose()
          End If
+         t.Dispose()
       End If
       Return retval
    End Function
@@ -436,10 +434,8 @@ Partial Public Class TransactionBO
          t.FillByRecordParentId(Me.TransactionID)
          If t.Count > 0 Then
             retval = True
-            t.Dispose()
-         Else
-            t.Dispose()
          End If
+         t.Dispose()
       End If
       Return retval
    End Function
