@@ -28,7 +28,7 @@ Partial Public Class TransactionBO
     Private Shared _propertyDescriptors As PropertyDescriptorDictionary
 
     ''' <summary>
-    ''' The maps that the shared constructor fills (TransactionBO.2.vb); the field information
+    ''' The maps that the shared constructor fills (TransactionBO.FieldMaps.vb); the field information
     ''' overrides return these.
     ''' </summary>
     Private Shared statProperties As PropertyDescriptorDictionary
