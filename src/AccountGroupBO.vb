@@ -12,7 +12,7 @@ Public Class AccountGroupBO
 #Region " Constructors "
     <System.Diagnostics.DebuggerNonUserCode()> _
     Public Sub New()
-      ' Required by the Framework Designer
+      ' Required by the Component Designer
       InitializeComponent()
       ' Handlers are attached in every constructor, including deserialization, so rule checks and
       ' defaults are wired however the object is created.
@@ -21,7 +21,7 @@ Public Class AccountGroupBO
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Public Sub New(ByVal Container As IContainer)
-      ' Required by the Framework Designer
+      ' Required by the Component Designer
       Container.Add(Me)
       InitializeComponent()
       InitLocalEvents()

@@ -27,7 +27,7 @@ Public Class ActivityStatementBO
     <System.Diagnostics.DebuggerNonUserCode()> _
     Public Sub New()
         MyBase.New()
-        ' This call is required by the BusinessLayer1 Class Designer.
+        ' This call is required by the BusinessLayer Class Designer.
         InitializeComponent()
     End Sub
 
@@ -64,8 +64,8 @@ Public Class ActivityStatementBO
         MyBase.Dispose(disposing)
     End Sub
 
-    'The BusinessLayer1 Class Designer requires the following procedure
-    'It can be modified using the BusinessLayer1 Class Designer.  
+    'The BusinessLayer Class Designer requires the following procedure
+    'It can be modified using the BusinessLayer Class Designer.  
     'Do not modify it using the code editor.
 
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -316,7 +316,7 @@ Public Class ActivityStatementBO
     End Function
 
     Protected Overrides Function CreateNewFieldSecurityEventArgs(ByVal Field As System.Enum, ByVal CustomField As String, ByVal PermissionKey As String, ByVal Perm As MicroFour.StrataFrame.Security.PermissionInfo) As MicroFour.StrataFrame.Business.CheckFieldSecurityEventArgsBase
-        Return New CheckFieldSecurityEventArgs(Of ActivityStatementBOFieldNames)(CType(Field, System.Enum), CustomField, PermissionKey, Perm)
+        Return New CheckFieldSecurityEventArgs(Of ActivityStatementBOFieldNames)(Field, CustomField, PermissionKey, Perm)
     End Function
 
     Public Event CheckFieldSecurity(ByVal sender As Object, ByVal e As CheckFieldSecurityEventArgs(Of ActivityStatementBOFieldNames))
@@ -2151,21 +2151,21 @@ Public Class ActivityStatementBO
         strSQL &= ") A"
         ' A separate instance runs the aggregate query, so this object's own rows and current
         ' position are not replaced. Only the values are copied across afterwards, and they are
-        ' read from cmd's current row.
-        Dim cmd As New ActivityStatementBO
-        cmd.FillDataTable(strSQL)
+        ' read from its current row.
+        Dim totals As New ActivityStatementBO
+        totals.FillDataTable(strSQL)
         ' A branch's Sum over no matching transactions yields NULL, but the outer Sum skips it and
         ' the other branches give that box a literal 0, so every box copied here holds a number.
         ' G11 holds the input-taxed and the tax-free purchases together.
-        If cmd.Count > 0 Then
-            Me.G1 = cmd.G1
-            Me.G2 = cmd.G2
-            Me.G3 = cmd.G3
-            Me.G4 = cmd.G4
-            Me.G10 = cmd.G10
-            Me.G11 = cmd.G11
-            Me.G13 = cmd.G13
-            Me.G14 = cmd.G14
+        If totals.Count > 0 Then
+            Me.G1 = totals.G1
+            Me.G2 = totals.G2
+            Me.G3 = totals.G3
+            Me.G4 = totals.G4
+            Me.G10 = totals.G10
+            Me.G11 = totals.G11
+            Me.G13 = totals.G13
+            Me.G14 = totals.G14
         Else
             ' Used when the query returns no rows. Setting zeros here means CalculateAmounts works
             ' with 0 for these boxes rather than Nothing.
@@ -2178,7 +2178,7 @@ Public Class ActivityStatementBO
             Me.G13 = 0
             Me.G14 = 0
         End If
-        cmd.Dispose()
+        totals.Dispose()
         ' The assignments to G1 through G14 above raise no event that triggers a recalculation, so
         ' the derived boxes are refreshed explicitly here. Without this call, G5, G6, G8, G9 and
         ' the purchase totals would keep their old values.

@@ -39,7 +39,7 @@ Partial Public Class TransactionBO
 			' VB string comparison treats Nothing as equal to String.Empty, so both Nothing and ""
 			' take the DBNull path. The change is tested before the write; testing after it would
 			' always find the values equal and never raise the event.
-			If Value <> CType(String.Empty, String) Then
+			If Value <> String.Empty Then
 				' A DBNull cell never equals a string, so filling a null column counts as a
 				' change. String equality here is ordinal, so a change of letter case alone also
 				' counts.
@@ -51,7 +51,7 @@ Partial Public Class TransactionBO
 				changed = True
 			End If
 
-			If Value <> CType(String.Empty, String) Then  'So we allow setting back to the empty string.
+			If Value <> String.Empty Then  'So we allow setting back to the empty string.
 				row("TransactionDesc") = Value
 			Else
 				' Empty input is stored as DBNull, never as "". The column therefore holds either
@@ -89,7 +89,7 @@ Partial Public Class TransactionBO
 			Dim row As DataRow = CurrentRow
 			' Same rules as TransactionDesc: Nothing or "" is stored as DBNull, and the change is
 			' tested before the write.
-			If Value <> CType(String.Empty, String) Then
+			If Value <> String.Empty Then
 				If Not row("Ref").Equals(Value) Then
 					changed = True
 				End If
@@ -97,7 +97,7 @@ Partial Public Class TransactionBO
 				changed = True
 			End If
 
-			If Value <> CType(String.Empty, String) Then  'So we allow setting back to the empty string.
+			If Value <> String.Empty Then  'So we allow setting back to the empty string.
 				row("Ref") = Value
 			Else
 				row("Ref") = DBNull.Value
@@ -131,7 +131,7 @@ Partial Public Class TransactionBO
 			Dim row As DataRow = CurrentRow
 			' Same rules as TransactionDesc: Nothing or "" becomes DBNull, and a null-to-null set
 			' raises nothing.
-			If Value <> CType(String.Empty, String) Then
+			If Value <> String.Empty Then
 				If Not row("InvoiceNumber").Equals(Value) Then
 					changed = True
 				End If
@@ -139,7 +139,7 @@ Partial Public Class TransactionBO
 				changed = True
 			End If
 
-			If Value <> CType(String.Empty, String) Then  'So we allow setting back to the empty string.
+			If Value <> String.Empty Then  'So we allow setting back to the empty string.
 				row("InvoiceNumber") = Value
 			Else
 				row("InvoiceNumber") = DBNull.Value
@@ -261,7 +261,7 @@ Partial Public Class TransactionBO
 			Dim row As DataRow = CurrentRow
 			' Same rules as TransactionDesc: empty input is stored as DBNull and reads back as
 			' String.Empty.
-			If Value <> CType(String.Empty, String) Then
+			If Value <> String.Empty Then
 				If Not row("CustomerName").Equals(Value) Then
 					changed = True
 				End If
@@ -269,7 +269,7 @@ Partial Public Class TransactionBO
 				changed = True
 			End If
 
-			If Value <> CType(String.Empty, String) Then  'So we allow setting back to the empty string.
+			If Value <> String.Empty Then  'So we allow setting back to the empty string.
 				row("CustomerName") = Value
 			Else
 				row("CustomerName") = DBNull.Value
@@ -303,7 +303,7 @@ Partial Public Class TransactionBO
 			Dim row As DataRow = CurrentRow
 			' Same rules as TransactionDesc: Nothing or "" is stored as DBNull, and the change is
 			' tested before the write.
-			If Value <> CType(String.Empty, String) Then
+			If Value <> String.Empty Then
 				If Not row("ContactName").Equals(Value) Then
 					changed = True
 				End If
@@ -311,7 +311,7 @@ Partial Public Class TransactionBO
 				changed = True
 			End If
 
-			If Value <> CType(String.Empty, String) Then  'So we allow setting back to the empty string.
+			If Value <> String.Empty Then  'So we allow setting back to the empty string.
 				row("ContactName") = Value
 			Else
 				row("ContactName") = DBNull.Value
@@ -345,7 +345,7 @@ Partial Public Class TransactionBO
 			Dim row As DataRow = CurrentRow
 			' Same rules as TransactionDesc: empty input becomes DBNull, and a case-only edit
 			' counts as a change.
-			If Value <> CType(String.Empty, String) Then
+			If Value <> String.Empty Then
 				If Not row("ContactTitle").Equals(Value) Then
 					changed = True
 				End If
@@ -353,7 +353,7 @@ Partial Public Class TransactionBO
 				changed = True
 			End If
 
-			If Value <> CType(String.Empty, String) Then  'So we allow setting back to the empty string.
+			If Value <> String.Empty Then  'So we allow setting back to the empty string.
 				row("ContactTitle") = Value
 			Else
 				row("ContactTitle") = DBNull.Value
@@ -387,7 +387,7 @@ Partial Public Class TransactionBO
 			Dim row As DataRow = CurrentRow
 			' Same rules as TransactionDesc: Nothing or "" is stored as DBNull, and the change is
 			' tested before the write.
-			If Value <> CType(String.Empty, String) Then
+			If Value <> String.Empty Then
 				If Not row("Address").Equals(Value) Then
 					changed = True
 				End If
@@ -395,7 +395,7 @@ Partial Public Class TransactionBO
 				changed = True
 			End If
 
-			If Value <> CType(String.Empty, String) Then  'So we allow setting back to the empty string.
+			If Value <> String.Empty Then  'So we allow setting back to the empty string.
 				row("Address") = Value
 			Else
 				row("Address") = DBNull.Value
@@ -429,7 +429,7 @@ Partial Public Class TransactionBO
 			Dim row As DataRow = CurrentRow
 			' Same rules as TransactionDesc: empty input becomes DBNull, and a null-to-null set
 			' raises nothing.
-			If Value <> CType(String.Empty, String) Then
+			If Value <> String.Empty Then
 				If Not row("City").Equals(Value) Then
 					changed = True
 				End If
@@ -437,7 +437,7 @@ Partial Public Class TransactionBO
 				changed = True
 			End If
 
-			If Value <> CType(String.Empty, String) Then  'So we allow setting back to the empty string.
+			If Value <> String.Empty Then  'So we allow setting back to the empty string.
 				row("City") = Value
 			Else
 				row("City") = DBNull.Value
@@ -471,7 +471,7 @@ Partial Public Class TransactionBO
 			Dim row As DataRow = CurrentRow
 			' Same rules as TransactionDesc: Nothing or "" is stored as DBNull, and the change is
 			' tested before the write.
-			If Value <> CType(String.Empty, String) Then
+			If Value <> String.Empty Then
 				If Not row("State").Equals(Value) Then
 					changed = True
 				End If
@@ -479,7 +479,7 @@ Partial Public Class TransactionBO
 				changed = True
 			End If
 
-			If Value <> CType(String.Empty, String) Then  'So we allow setting back to the empty string.
+			If Value <> String.Empty Then  'So we allow setting back to the empty string.
 				row("State") = Value
 			Else
 				row("State") = DBNull.Value
@@ -513,7 +513,7 @@ Partial Public Class TransactionBO
 			Dim row As DataRow = CurrentRow
 			' Same rules as TransactionDesc: empty input becomes DBNull and reads back as
 			' String.Empty.
-			If Value <> CType(String.Empty, String) Then
+			If Value <> String.Empty Then
 				If Not row("PostCode").Equals(Value) Then
 					changed = True
 				End If
@@ -521,7 +521,7 @@ Partial Public Class TransactionBO
 				changed = True
 			End If
 
-			If Value <> CType(String.Empty, String) Then  'So we allow setting back to the empty string.
+			If Value <> String.Empty Then  'So we allow setting back to the empty string.
 				row("PostCode") = Value
 			Else
 				row("PostCode") = DBNull.Value

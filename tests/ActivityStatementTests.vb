@@ -225,7 +225,7 @@ Public Class ActivityStatementBranchTests
 
 End Class
 
-''' <summary>Job 22, on a schema of its own.</summary>
+''' <summary>The statement report, on a schema of its own.</summary>
 Public Class ActivityStatementReportTests
     Implements IClassFixture(Of DatabaseFixture)
 
