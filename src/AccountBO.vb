@@ -37,14 +37,14 @@ Partial Public Class AccountBO
 
         Dim cmd As New SqlCommand()
         Dim strSql As String = Common.QUERY_ACCOUNT
-        Dim sql As String = " AND g.AccountGroup = @AccountGroup"
+        Dim sqlWhere As String = " AND g.AccountGroup = @AccountGroup"
         ' A Nothing group is sent as an empty string, because SqlClient treats a parameter whose
         ' value is Nothing as not supplied.
         cmd.Parameters.AddWithValue("@AccountGroup", If(accountGroup, String.Empty))
 
         Dim sort As String = ""
         If excludeSplit Then
-            sql += " AND g.AccountCode <> @SplitCode"
+            sqlWhere += " AND g.AccountCode <> @SplitCode"
             cmd.Parameters.AddWithValue("@SplitCode", If(BusinessSettings.SplitTransactionCode, String.Empty))
         End If
 
@@ -53,7 +53,7 @@ Partial Public Class AccountBO
             sort = " ORDER BY " & sortField
         End If
 
-        strSql += sql
+        strSql += sqlWhere
         If sort.Length > 0 Then
             strSql += sort
         End If
@@ -69,18 +69,18 @@ Partial Public Class AccountBO
     Public Sub FillAll(Optional ByVal includeSplitCode As Boolean = False)
 
         ' PrimaryKeyFields(0) is "AccountGroup", so FillAll sorts by group only.
-        Dim qry = PrimaryKeyFields.GetValue(0)
+        Dim sortField = PrimaryKeyFields.GetValue(0)
         Dim excludeSplitCode = Not includeSplitCode
 
         Dim cmd As New SqlCommand()
         Dim sql As String = Common.QUERY_ACCOUNT
         Dim sqlWhere As String = ""
         Dim sort As String = ""
-        If qry.Length > 0 Then
+        If sortField.Length > 0 Then
             If 1 = 0 Then
             Else
                 ' Home made query not null.
-                sort = " ORDER BY " & qry
+                sort = " ORDER BY " & sortField
             End If
         End If
 

@@ -14,7 +14,7 @@ Public MustInherit Class BusinessSettings
     ''' <summary>
     ''' These three codes must stay distinct, because both mapping methods below select on them.
     ''' </summary>
-    Private Const _RECODE_CODE_INCOME As String = "I"
+    Private Const _RECORD_CODE_INCOME As String = "I"
     Private Const _RECORD_CODE_EXPENSE As String = "O"
     Private Const _RECORD_CODE_INCPEND As String = "P"
 
@@ -22,9 +22,9 @@ Public MustInherit Class BusinessSettings
     Private Const _TAXCODE_TAXFREE As String = "FRE"
     Private Const _TAXCODE_INPUT As String = "INP"
 
-    Private Const _NO_SPLIT_TRANSACTION As String = "xxxx"
+    Private Const _SPLIT_TRANSACTION_CODE As String = "xxxx"
 
-    Private Const _SPLIT_TRANSACTION_CODE As _
+    Private Const _SPLIT_TRANSACTION_DESCRIPTION As _
               String = "<Split Transaction>"
 
 #End Region
@@ -41,16 +41,16 @@ Public MustInherit Class BusinessSettings
         Get
 
             'What year are we on...
-            Dim _ObjT As New TransactionBO
+            Dim _TransactionBO As New TransactionBO
             Dim _taxyear As Short
 
             ' Every read of this property runs database queries, so callers that need the value
             ' more than once should keep it. The latest income transaction decides the year;
             ' expenses and unpaid invoices are not looked at.
-            _ObjT.FillByMaxTransactionDate(TransactionBO.FenlaBexTransactionTypes.Income)
+            _TransactionBO.FillByMaxTransactionDate(TransactionBO.FenlaBexTransactionTypes.Income)
 
-            If _ObjT.TransactionDate IsNot Nothing Then
-                _taxyear = SelectionBO.GetTaxYearFromDate(_ObjT.TransactionDate.Value)
+            If _TransactionBO.TransactionDate IsNot Nothing Then
+                _taxyear = SelectionBO.GetTaxYearFromDate(_TransactionBO.TransactionDate.Value)
             Else
 
                 ' Fallback order: the tax year for today if it is set up, else the highest tax
@@ -79,7 +79,7 @@ Public MustInherit Class BusinessSettings
 
             End If
 
-            _ObjT.Dispose()
+            _TransactionBO.Dispose()
             Return _taxyear
         End Get
     End Property
@@ -123,7 +123,7 @@ Public MustInherit Class BusinessSettings
 
     Public Shared ReadOnly Property RecordCodeIncome() As String
         Get
-            Return _RECODE_CODE_INCOME
+            Return _RECORD_CODE_INCOME
         End Get
     End Property
     Public Shared ReadOnly Property RecordCodeIncomePending() As String
@@ -161,12 +161,12 @@ Public MustInherit Class BusinessSettings
 
     Public Shared ReadOnly Property SplitTransactionCode() As String
         Get
-            Return _NO_SPLIT_TRANSACTION
+            Return _SPLIT_TRANSACTION_CODE
         End Get
     End Property
     Public Shared ReadOnly Property SplitTransactionDescription() As String
         Get
-            Return _SPLIT_TRANSACTION_CODE
+            Return _SPLIT_TRANSACTION_DESCRIPTION
         End Get
     End Property
 
@@ -193,7 +193,7 @@ Public MustInherit Class BusinessSettings
             Case TransactionBO.FenlaBexTransactionTypes.Expense
                 Return _RECORD_CODE_EXPENSE
             Case TransactionBO.FenlaBexTransactionTypes.Income
-                Return _RECODE_CODE_INCOME
+                Return _RECORD_CODE_INCOME
             Case TransactionBO.FenlaBexTransactionTypes.UnpaidInvoice
                 Return _RECORD_CODE_INCPEND
             Case Else

@@ -54,7 +54,7 @@ Public Class CustomerBO
   ''' <summary>
   ''' The list is in column order and holds 18 names, one per enum value below CUSTOM_FIELD.
   ''' </summary>
-  Private Shared ReadOnly _minCustomerBOFields As New System.Collections.Generic.List(Of String)(18) From _
+  Private Shared ReadOnly mAllFields As New System.Collections.Generic.List(Of String)(18) From _
         {
           "CustomerID",
           "CustomerName",
@@ -80,7 +80,7 @@ Public Class CustomerBO
   ''' Each DbType must agree with the DataColumn type in CreateTableSchema and with the property
   ''' type. For example, Terms is Int16 in all three.
   ''' </summary>
-  Private Shared ReadOnly _minCustomerBOFieldTypes As New System.Collections.Generic.Dictionary(Of String, System.Data.DbType)(18) From _
+  Private Shared ReadOnly mFieldDbTypes As New System.Collections.Generic.Dictionary(Of String, System.Data.DbType)(18) From _
         {
           {"CustomerID", DbType.Int32},
           {"CustomerName", DbType.String},
@@ -106,7 +106,7 @@ Public Class CustomerBO
   ''' This table has one more entry than the per-column tables. The extra entry maps CUSTOM_FIELD,
   ''' which is why its capacity is 19 against 18.
   ''' </summary>
-  Private Shared ReadOnly _minCustomerBOFieldEnums As New BusinessLayerFieldEnumDictionary(19) From _
+  Private Shared ReadOnly mFieldEnums As New BusinessLayerFieldEnumDictionary(19) From _
         {
           {"CustomerID", CustomerBOFieldNames.CustomerID},
           {"CustomerName", CustomerBOFieldNames.CustomerName},
@@ -133,7 +133,7 @@ Public Class CustomerBO
   ''' These are maximum lengths for the string columns. For example, CustomerName allows 40
   ''' characters and TaxCode allows 3. Every column that is not a string carries 0.
   ''' </summary>
-  Private Shared ReadOnly _minCustomerBOFieldLengths As New System.Collections.Generic.Dictionary(Of String, Integer)(18) From _
+  Private Shared ReadOnly mFieldLengths As New System.Collections.Generic.Dictionary(Of String, Integer)(18) From _
         {
           {"CustomerID", 0},
           {"CustomerName", 40},
@@ -159,7 +159,7 @@ Public Class CustomerBO
   ''' There is one integer per column, kept parallel to FieldDbTypes. In this table, columns with
   ''' the same DbType always share the same value.
   ''' </summary>
-  Private Shared ReadOnly _minCustomerBOFieldNativeDbTypes As New System.Collections.Generic.Dictionary(Of String, Integer)(18) From _
+  Private Shared ReadOnly mFieldNativeDbTypes As New System.Collections.Generic.Dictionary(Of String, Integer)(18) From _
         {
           {"CustomerID", 3},
           {"CustomerName", 203},
@@ -184,7 +184,7 @@ Public Class CustomerBO
   ''' <summary>
   ''' This dictionary is never filled in this class, so no field has a permission key here.
   ''' </summary>
-  Private Shared ReadOnly _minCustomerBOFieldPermissionKeys As New System.Collections.Generic.Dictionary(Of String, String)(18)
+  Private Shared ReadOnly mFieldPermissionKeys As New System.Collections.Generic.Dictionary(Of String, String)(18)
 
 #End Region
 
@@ -682,37 +682,37 @@ Public Class CustomerBO
 
   Public Overrides ReadOnly Property AllFieldsList As System.Collections.Generic.List(Of String)
     Get
-      Return _minCustomerBOFields
+      Return mAllFields
     End Get
   End Property
 
   Public Overrides ReadOnly Property FieldDbTypes As System.Collections.Generic.Dictionary(Of String, System.Data.DbType)
     Get
-      Return _minCustomerBOFieldTypes
+      Return mFieldDbTypes
     End Get
   End Property
 
   Public Overrides ReadOnly Property FieldEnums As BusinessLayerFieldEnumDictionary
     Get
-      Return _minCustomerBOFieldEnums
+      Return mFieldEnums
     End Get
   End Property
 
   Public Overrides ReadOnly Property FieldLengths As System.Collections.Generic.Dictionary(Of String, Integer)
     Get
-      Return _minCustomerBOFieldLengths
+      Return mFieldLengths
     End Get
   End Property
 
   Public Overrides ReadOnly Property FieldNativeDbTypes As System.Collections.Generic.Dictionary(Of String, Integer)
     Get
-      Return _minCustomerBOFieldNativeDbTypes
+      Return mFieldNativeDbTypes
     End Get
   End Property
 
   Public Overrides ReadOnly Property FieldPermissionKeys As System.Collections.Generic.Dictionary(Of String, String)
     Get
-      Return _minCustomerBOFieldPermissionKeys
+      Return mFieldPermissionKeys
     End Get
   End Property
 

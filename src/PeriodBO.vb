@@ -747,7 +747,7 @@ Public Property UpdDate() As Nullable(Of System.DateTime)
     End Sub
 
     ' Whether the custom property descriptors have already been evaluated
-    Private Shared _areCustomPdcsAdded As Boolean = False
+    Private Shared _customDescriptorsEvaluated As Boolean = False
 
     ''' <summary>
     ''' When overridden in a child class, returns whether custom <see cref="System.ComponentModel.PropertyDescriptor">PropertyDescriptors</see>
@@ -775,12 +775,12 @@ Public Property UpdDate() As Nullable(Of System.DateTime)
 
             ' Implementation:
 
-            Dim previous As Boolean = _areCustomPdcsAdded
+            Dim previous As Boolean = _customDescriptorsEvaluated
             ' The flag is Shared, so only the very first read in the process, from any
             ' PeriodBO instance, returns False. The read also sets the flag, and every later
             ' read returns True for every instance. Reading this property therefore changes
             ' state; a debugger watch or an extra call consumes the single False.
-            _areCustomPdcsAdded = True
+            _customDescriptorsEvaluated = True
             ' Returning the value from before the set is what makes the first caller see False
             ' and do the evaluation once.
             Return previous
@@ -793,14 +793,14 @@ Public Property UpdDate() As Nullable(Of System.DateTime)
 
     ' Field descriptors for this object
     Private Shared _propertyDescriptors As New PropertyDescriptorDictionary(13) From {
-          {"ID", New Fpdc_PeriodBO(PeriodBOFieldNames.ID, GetType(Int16))} _
-        , {"PeriodNumber", New Fpdc_PeriodBO(PeriodBOFieldNames.PeriodNumber, GetType(Int16))} _
-        , {"PeriodName", New Fpdc_PeriodBO(PeriodBOFieldNames.PeriodName, GetType(System.String))} _
-        , {"Comment", New Fpdc_PeriodBO(PeriodBOFieldNames.Comment, GetType(System.String))} _
-        , {"InsUser", New Fpdc_PeriodBO(PeriodBOFieldNames.InsUser, GetType(System.String))} _
-        , {"InsDate", New Fpdc_PeriodBO(PeriodBOFieldNames.InsDate, GetType(System.DateTime))} _
-        , {"UpdUser", New Fpdc_PeriodBO(PeriodBOFieldNames.UpdUser, GetType(System.String))} _
-        , {"UpdDate", New Fpdc_PeriodBO(PeriodBOFieldNames.UpdDate, GetType(System.DateTime))}
+          {"ID", New PeriodBOFieldDescriptor(PeriodBOFieldNames.ID, GetType(Int16))} _
+        , {"PeriodNumber", New PeriodBOFieldDescriptor(PeriodBOFieldNames.PeriodNumber, GetType(Int16))} _
+        , {"PeriodName", New PeriodBOFieldDescriptor(PeriodBOFieldNames.PeriodName, GetType(System.String))} _
+        , {"Comment", New PeriodBOFieldDescriptor(PeriodBOFieldNames.Comment, GetType(System.String))} _
+        , {"InsUser", New PeriodBOFieldDescriptor(PeriodBOFieldNames.InsUser, GetType(System.String))} _
+        , {"InsDate", New PeriodBOFieldDescriptor(PeriodBOFieldNames.InsDate, GetType(System.DateTime))} _
+        , {"UpdUser", New PeriodBOFieldDescriptor(PeriodBOFieldNames.UpdUser, GetType(System.String))} _
+        , {"UpdDate", New PeriodBOFieldDescriptor(PeriodBOFieldNames.UpdDate, GetType(System.DateTime))}
     }
 
     ''' <summary>
@@ -829,7 +829,7 @@ Public Property UpdDate() As Nullable(Of System.DateTime)
     ''' <summary>
     ''' Provides the field property descriptors for the fields of the <see cref="PeriodBO" /> class.
     ''' </summary>
-    Private Class Fpdc_PeriodBO
+    Private Class PeriodBOFieldDescriptor
         Inherits FieldPropertyDescriptor(Of PeriodBOFieldNames)
 
         ''' <summary>
@@ -956,9 +956,7 @@ Public Property UpdDate() As Nullable(Of System.DateTime)
     End Sub
 
     ''' <summary>
-    ''' Filters on the literal 0, which is FenlaBexPeriodTypes.Month because Month is the first
-    ''' member (Month = 0, Quarter = 1, Year = 2). It does not reference the enum, so reordering
-    ''' or renumbering the enum changes FillByPeriodType(Month) but not this method. The
+    ''' Filters on FenlaBexPeriodTypes.Month, as FillByPeriodType(Month) does. The
     ''' PeriodType column is used only in the WHERE clause; it is not in AllFieldNames or the
     ''' table schema, so it is never loaded into the row.
     ''' </summary>
@@ -967,7 +965,7 @@ Public Property UpdDate() As Nullable(Of System.DateTime)
         ' Implementation:
 
 
-        Call FillDataTable("WHERE [dbo].[Period].[PeriodType] = " & CType(0, Short).ToString)
+        Call FillDataTable("WHERE [dbo].[Period].[PeriodType] = " & CShort(FenlaBexPeriodTypes.Month).ToString)
 
     End Sub
 

@@ -356,15 +356,15 @@ Partial Public Class SelectionBO
 			Return CType(CurrentRow(COLUMN_ID), System.Int32)
 		End Get
 		Set(ByVal Value As System.Int32)
-			Dim CurrentValue As Boolean = False
+			Dim valueChanged As Boolean = False
 			With CurrentRow
 				' First determine if the current value is actually being changed.
 				If .Item(COLUMN_ID).Equals(Value) = False Then
-					CurrentValue = True
+					valueChanged = True
 				End If
 				.Item(COLUMN_ID) = Value
 			End With
-			If CurrentValue Then
+			If valueChanged Then
 				OnIDChanged(Me, New System.EventArgs())
 			End If
 		End Set
@@ -378,18 +378,18 @@ Partial Public Class SelectionBO
             Return CType(CurrentRow(COLUMN_PERIOD_OPTION), System.Int16)
         End Get
         Set(ByVal Value As System.Int16)
-            Dim CurrentValue As Boolean = False
+            Dim valueChanged As Boolean = False
             With CurrentRow
                 ' First determine if the current value is actually being changed.
                 If .Item(COLUMN_PERIOD_OPTION).Equals(Value) = False Then
-                    CurrentValue = True
+                    valueChanged = True
                 End If
                 .Item(COLUMN_PERIOD_OPTION) = Value
             End With
             ' The event fires only after the new value is written to the row, so PeriodDateChanged
             ' reads the updated value when it recalculates. Writing the same value raises no
             ' event.
-            If CurrentValue Then
+            If valueChanged Then
                 OnPeriodOptionChanged(Me, New System.EventArgs())
             End If
         End Set
@@ -409,17 +409,17 @@ Partial Public Class SelectionBO
             End If
         End Get
         Set(ByVal Value As System.Nullable(Of System.Int16))
-            Dim CurrentValue As Boolean = False
+            Dim valueChanged As Boolean = False
             With CurrentRow
                 ' First determine if the current value is actually being changed.
                 If Value.HasValue Then
                     If .Item(COLUMN_PERIOD_MONTH_NUMBER).Equals(Value.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 Else
                     ' Clearing a field that is already null raises no event.
                     If .Item(COLUMN_PERIOD_MONTH_NUMBER).Equals(DBNull.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 End If
                 If Value.HasValue Then
@@ -428,7 +428,7 @@ Partial Public Class SelectionBO
                     .Item(COLUMN_PERIOD_MONTH_NUMBER) = DBNull.Value
                 End If
             End With
-            If CurrentValue Then
+            If valueChanged Then
                 OnPeriodMonthNumberChanged(Me, New System.EventArgs())
             End If
         End Set
@@ -448,16 +448,16 @@ Partial Public Class SelectionBO
             End If
         End Get
         Set(ByVal Value As System.Nullable(Of System.DateTime))
-            Dim CurrentValue As Boolean = False
+            Dim valueChanged As Boolean = False
             With CurrentRow
                 ' First determine if the current value is actually being changed.
                 If Value.HasValue Then
                     If .Item(COLUMN_PERIOD_MONTH_START).Equals(Value.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 Else
                     If .Item(COLUMN_PERIOD_MONTH_START).Equals(DBNull.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 End If
                 If Value.HasValue Then
@@ -466,7 +466,7 @@ Partial Public Class SelectionBO
                     .Item(COLUMN_PERIOD_MONTH_START) = DBNull.Value
                 End If
             End With
-            If CurrentValue Then
+            If valueChanged Then
                 OnPeriodMonthStartChanged(Me, New System.EventArgs())
             End If
         End Set
@@ -486,16 +486,16 @@ Partial Public Class SelectionBO
             End If
         End Get
         Set(ByVal Value As System.Nullable(Of System.DateTime))
-            Dim CurrentValue As Boolean = False
+            Dim valueChanged As Boolean = False
             With CurrentRow
                 ' First determine if the current value is actually being changed.
                 If Value.HasValue Then
                     If .Item(COLUMN_PERIOD_MONTH_END).Equals(Value.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 Else
                     If .Item(COLUMN_PERIOD_MONTH_END).Equals(DBNull.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 End If
                 If Value.HasValue Then
@@ -504,7 +504,7 @@ Partial Public Class SelectionBO
                     .Item(COLUMN_PERIOD_MONTH_END) = DBNull.Value
                 End If
             End With
-            If CurrentValue Then
+            If valueChanged Then
                 OnPeriodMonthEndChanged(Me, New System.EventArgs())
             End If
         End Set
@@ -524,16 +524,16 @@ Partial Public Class SelectionBO
             End If
         End Get
         Set(ByVal Value As System.Nullable(Of System.Int16))
-            Dim CurrentValue As Boolean = False
+            Dim valueChanged As Boolean = False
             With CurrentRow
                 ' First determine if the current value is actually being changed.
                 If Value.HasValue Then
                     If .Item(COLUMN_PERIOD_QUARTER_NUMBER).Equals(Value.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 Else
                     If .Item(COLUMN_PERIOD_QUARTER_NUMBER).Equals(DBNull.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 End If
                 If Value.HasValue Then
@@ -542,7 +542,7 @@ Partial Public Class SelectionBO
                     .Item(COLUMN_PERIOD_QUARTER_NUMBER) = DBNull.Value
                 End If
             End With
-            If CurrentValue Then
+            If valueChanged Then
                 OnPeriodQuarterNumberChanged(Me, New System.EventArgs())
             End If
         End Set
@@ -562,16 +562,16 @@ Partial Public Class SelectionBO
             End If
         End Get
         Set(ByVal Value As System.Nullable(Of System.DateTime))
-            Dim CurrentValue As Boolean = False
+            Dim valueChanged As Boolean = False
             With CurrentRow
                 ' First determine if the current value is actually being changed.
                 If Value.HasValue Then
                     If .Item(COLUMN_PERIOD_QUARTER_START).Equals(Value.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 Else
                     If .Item(COLUMN_PERIOD_QUARTER_START).Equals(DBNull.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 End If
                 If Value.HasValue Then
@@ -580,7 +580,7 @@ Partial Public Class SelectionBO
                     .Item(COLUMN_PERIOD_QUARTER_START) = DBNull.Value
                 End If
             End With
-            If CurrentValue Then
+            If valueChanged Then
                 OnPeriodQuarterStartChanged(Me, New System.EventArgs())
             End If
         End Set
@@ -600,16 +600,16 @@ Partial Public Class SelectionBO
             End If
         End Get
         Set(ByVal Value As System.Nullable(Of System.DateTime))
-            Dim CurrentValue As Boolean = False
+            Dim valueChanged As Boolean = False
             With CurrentRow
                 ' First determine if the current value is actually being changed.
                 If Value.HasValue Then
                     If .Item(COLUMN_PERIOD_QUARTER_END).Equals(Value.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 Else
                     If .Item(COLUMN_PERIOD_QUARTER_END).Equals(DBNull.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 End If
                 If Value.HasValue Then
@@ -618,7 +618,7 @@ Partial Public Class SelectionBO
                     .Item(COLUMN_PERIOD_QUARTER_END) = DBNull.Value
                 End If
             End With
-            If CurrentValue Then
+            If valueChanged Then
                 OnPeriodQuarterEndChanged(Me, New System.EventArgs())
             End If
         End Set
@@ -638,16 +638,16 @@ Partial Public Class SelectionBO
             End If
         End Get
         Set(ByVal Value As System.Nullable(Of System.DateTime))
-            Dim CurrentValue As Boolean = False
+            Dim valueChanged As Boolean = False
             With CurrentRow
                 ' First determine if the current value is actually being changed.
                 If Value.HasValue Then
                     If .Item(COLUMN_PERIOD_END_FIN_YEAR).Equals(Value.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 Else
                     If .Item(COLUMN_PERIOD_END_FIN_YEAR).Equals(DBNull.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 End If
                 If Value.HasValue Then
@@ -656,7 +656,7 @@ Partial Public Class SelectionBO
                     .Item(COLUMN_PERIOD_END_FIN_YEAR) = DBNull.Value
                 End If
             End With
-            If CurrentValue Then
+            If valueChanged Then
                 OnPeriodEndFinYearChanged(Me, New System.EventArgs())
             End If
         End Set
@@ -676,16 +676,16 @@ Partial Public Class SelectionBO
             End If
         End Get
         Set(ByVal Value As System.Nullable(Of System.Int16))
-            Dim CurrentValue As Boolean = False
+            Dim valueChanged As Boolean = False
             With CurrentRow
                 ' First determine if the current value is actually being changed.
                 If Value.HasValue Then
                     If .Item(COLUMN_CURRENT_TAX_YEAR).Equals(Value.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 Else
                     If .Item(COLUMN_CURRENT_TAX_YEAR).Equals(DBNull.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 End If
                 If Value.HasValue Then
@@ -694,7 +694,7 @@ Partial Public Class SelectionBO
                     .Item(COLUMN_CURRENT_TAX_YEAR) = DBNull.Value
                 End If
             End With
-            If CurrentValue Then
+            If valueChanged Then
                 OnCurrentTaxYearChanged(Me, New System.EventArgs())
             End If
         End Set
@@ -714,16 +714,16 @@ Partial Public Class SelectionBO
             End If
         End Get
         Set(ByVal Value As System.Nullable(Of System.DateTime))
-            Dim CurrentValue As Boolean = False
+            Dim valueChanged As Boolean = False
             With CurrentRow
                 ' First determine if the current value is actually being changed.
                 If Value.HasValue Then
                     If .Item(COLUMN_PERIOD_START).Equals(Value.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 Else
                     If .Item(COLUMN_PERIOD_START).Equals(DBNull.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 End If
                 If Value.HasValue Then
@@ -732,7 +732,7 @@ Partial Public Class SelectionBO
                     .Item(COLUMN_PERIOD_START) = DBNull.Value
                 End If
             End With
-            If CurrentValue Then
+            If valueChanged Then
                 OnPeriodStartChanged(Me, New System.EventArgs())
             End If
         End Set
@@ -752,16 +752,16 @@ Partial Public Class SelectionBO
             End If
         End Get
         Set(ByVal Value As System.Nullable(Of System.DateTime))
-            Dim CurrentValue As Boolean = False
+            Dim valueChanged As Boolean = False
             With CurrentRow
                 ' First determine if the current value is actually being changed.
                 If Value.HasValue Then
                     If .Item(COLUMN_PERIOD_END).Equals(Value.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 Else
                     If .Item(COLUMN_PERIOD_END).Equals(DBNull.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 End If
                 If Value.HasValue Then
@@ -770,7 +770,7 @@ Partial Public Class SelectionBO
                     .Item(COLUMN_PERIOD_END) = DBNull.Value
                 End If
             End With
-            If CurrentValue Then
+            If valueChanged Then
                 OnPeriodEndChanged(Me, New System.EventArgs())
             End If
         End Set
@@ -793,16 +793,16 @@ Partial Public Class SelectionBO
             End If
         End Get
         Set(ByVal Value As System.DateTime)
-            Dim CurrentValue As Boolean = False
+            Dim valueChanged As Boolean = False
             With CurrentRow
                 ' First determine if the current value is actually being changed.
                 If Value <> #1/1/1800# Then
                     If .Item(COLUMN_DATE_FILTER_FROM).Equals(Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 Else
                     If .Item(COLUMN_DATE_FILTER_FROM).Equals(DBNull.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 End If
                 If Value <> #1/1/1800# Then
@@ -811,7 +811,7 @@ Partial Public Class SelectionBO
                     .Item(COLUMN_DATE_FILTER_FROM) = DBNull.Value
                 End If
             End With
-            If CurrentValue Then
+            If valueChanged Then
                 OnDateFilterFromChanged(Me, New System.EventArgs())
             End If
         End Set
@@ -832,16 +832,16 @@ Partial Public Class SelectionBO
             End If
         End Get
         Set(ByVal Value As System.DateTime)
-            Dim CurrentValue As Boolean = False
+            Dim valueChanged As Boolean = False
             With CurrentRow
                 ' First determine if the current value is actually being changed.
                 If Value <> #1/1/1800# Then
                     If .Item(COLUMN_DATE_FILTER_TO).Equals(Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 Else
                     If .Item(COLUMN_DATE_FILTER_TO).Equals(DBNull.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 End If
                 If Value <> #1/1/1800# Then
@@ -850,7 +850,7 @@ Partial Public Class SelectionBO
                     .Item(COLUMN_DATE_FILTER_TO) = DBNull.Value
                 End If
             End With
-            If CurrentValue Then
+            If valueChanged Then
                 OnDateFilterToChanged(Me, New System.EventArgs())
             End If
         End Set
@@ -870,16 +870,16 @@ Partial Public Class SelectionBO
             End If
         End Get
         Set(ByVal Value As System.Nullable(Of System.DateTime))
-            Dim CurrentValue As Boolean = False
+            Dim valueChanged As Boolean = False
             With CurrentRow
                 ' First determine if the current value is actually being changed.
                 If Value.HasValue Then
                     If .Item(COLUMN_LAST_BACKUP_DATE).Equals(Value.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 Else
                     If .Item(COLUMN_LAST_BACKUP_DATE).Equals(DBNull.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 End If
                 If Value.HasValue Then
@@ -888,7 +888,7 @@ Partial Public Class SelectionBO
                     .Item(COLUMN_LAST_BACKUP_DATE) = DBNull.Value
                 End If
             End With
-            If CurrentValue Then
+            If valueChanged Then
                 OnLastBackupDateChanged(Me, New System.EventArgs())
             End If
         End Set
@@ -908,16 +908,16 @@ Partial Public Class SelectionBO
             End If
         End Get
         Set(ByVal Value As System.String)
-            Dim CurrentValue As Boolean = False
+            Dim valueChanged As Boolean = False
             With CurrentRow
                 ' First determine if the current value is actually being changed.
                 If Value <> String.Empty Then
                     If .Item(COLUMN_LAST_BACKUP_FILE_PATH).Equals(Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 Else
                     If .Item(COLUMN_LAST_BACKUP_FILE_PATH).Equals(DBNull.Value) = False Then
-                        CurrentValue = True
+                        valueChanged = True
                     End If
                 End If
                 If Value <> String.Empty Then
@@ -926,7 +926,7 @@ Partial Public Class SelectionBO
                     .Item(COLUMN_LAST_BACKUP_FILE_PATH) = DBNull.Value
                 End If
             End With
-            If CurrentValue Then
+            If valueChanged Then
                 OnLastBackupFilePathChanged(Me, New System.EventArgs())
             End If
         End Set
@@ -1107,7 +1107,7 @@ Partial Public Class SelectionBO
 	''' <summary>
 	''' Recomputes the derived dates whenever a new row is added.
 	''' </summary>
-	Private Sub MarkDependentSelectionsNew(ByVal e As System.EventArgs) Handles MyBase.AfterAddNew
+	Private Sub SelectionBO_AfterAddNew(ByVal e As System.EventArgs) Handles MyBase.AfterAddNew
 
 		FieldsChanged()
 
@@ -1132,7 +1132,7 @@ Partial Public Class SelectionBO
 		' leaves only PeriodStart and PeriodEnd set, and to the default Date.
 		Select Case PeriodOption
 
-			Case 0
+			Case PeriodBO.FenlaBexPeriodTypes.Month
 
 				' Both values are needed. If either is null, the month pair stays cleared.
 				If Not IsNothing(PeriodMonthNumber) And Not IsNothing(CurrentTaxYear) Then
@@ -1149,7 +1149,7 @@ Partial Public Class SelectionBO
 
 				End If
 
-			Case 1
+			Case PeriodBO.FenlaBexPeriodTypes.Quarter
 				If Not IsNothing(PeriodQuarterNumber) And Not IsNothing(CurrentTaxYear) Then
 					Dim yr, mth As Integer
 					Dim mthEnd As Date
@@ -1169,7 +1169,7 @@ Partial Public Class SelectionBO
 
 				End If
 
-			Case 2  'The selected tax year
+			Case PeriodBO.FenlaBexPeriodTypes.Year  'The selected tax year
 				If Not IsNothing(CurrentTaxYear) Then
 					' A tax year of 0 counts as False here, so no dates are produced for it.
 					If CurrentTaxYear Then

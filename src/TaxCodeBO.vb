@@ -17,7 +17,7 @@ Public Class TaxCodeBO
     ''' This is the primary key list. PrimaryKeyFields hands out this shared array itself, so a
     ''' change made through it affects every instance.
     ''' </summary>
-    Private Shared s_fieldNamesForInsert() As String = {TaxCodeBOFieldNames.TaxCode.ToString}
+    Private Shared s_primaryKeyFields() As String = {TaxCodeBOFieldNames.TaxCode.ToString}
 
 #End Region
 
@@ -27,7 +27,7 @@ Public Class TaxCodeBO
     ''' The capacity of 7 matches the seven real fields. s_fieldEnums uses 8 because it also holds
     ''' CUSTOM_FIELD.
     ''' </summary>
-    Private Shared s_brokenRuleKeys As New List(Of String)(7)
+    Private Shared s_allFieldsList As New List(Of String)(7)
     Private Shared s_dbTypes As New Dictionary(Of String, DbType)(7)
     Private Shared s_fieldEnums As New BusinessLayerFieldEnumDictionary(8)
     Private Shared s_lengths As New Dictionary(Of String, Integer)(7)
@@ -51,13 +51,13 @@ Public Class TaxCodeBO
         c_propertyDescriptors.Add("UpdUser", New TaxCode_PropertyDescriptor(TaxCodeBOFieldNames.UpdUser, GetType(String)))
         c_propertyDescriptors.Add("UpdDate", New TaxCode_PropertyDescriptor(TaxCodeBOFieldNames.UpdDate, GetType(DateTime)))
 
-        s_brokenRuleKeys.Add("TaxCode")
-        s_brokenRuleKeys.Add("TaxDescription")
-        s_brokenRuleKeys.Add("TaxPercent")
-        s_brokenRuleKeys.Add("InsUser")
-        s_brokenRuleKeys.Add("InsDate")
-        s_brokenRuleKeys.Add("UpdUser")
-        s_brokenRuleKeys.Add("UpdDate")
+        s_allFieldsList.Add("TaxCode")
+        s_allFieldsList.Add("TaxDescription")
+        s_allFieldsList.Add("TaxPercent")
+        s_allFieldsList.Add("InsUser")
+        s_allFieldsList.Add("InsDate")
+        s_allFieldsList.Add("UpdUser")
+        s_allFieldsList.Add("UpdDate")
 
         s_dbTypes.Add("TaxCode", DbType.String)
         s_dbTypes.Add("TaxDescription", DbType.String)
@@ -202,7 +202,7 @@ Public Class TaxCodeBO
 
     Public Overrides ReadOnly Property PrimaryKeyFields() As String()
         Get
-            Return s_fieldNamesForInsert
+            Return s_primaryKeyFields
         End Get
     End Property
 
@@ -271,7 +271,7 @@ Public Class TaxCodeBO
     ''' </summary>
     Public Overrides ReadOnly Property AllFieldsList() As System.Collections.Generic.List(Of String)
         Get
-            Return s_brokenRuleKeys
+            Return s_allFieldsList
         End Get
     End Property
 

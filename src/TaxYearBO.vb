@@ -123,7 +123,7 @@ Public Class TaxYearBO
     ''' PrimaryKeyFields hands it out directly, so a caller that writes into it changes the key for
     ''' all of them.
     ''' </summary>
-    Private Shared ReadOnlyPrimaryKeyFields As String() = New String() {"TaxYear"}
+    Private Shared mPrimaryKeyFields As String() = New String() {"TaxYear"}
 
     ''' <summary>
     ''' Gets the name of all of the fields in the associated database table.
@@ -131,7 +131,7 @@ Public Class TaxYearBO
     Protected Overrides ReadOnly Property AllFieldNames() As String
         Get
             ' This list must name the same eight columns, in the same order, as CreateTableSchema,
-            ' ReadOnlyAllFields and the other dictionaries. A name added in one place only leaves
+            ' mAllFields and the other dictionaries. A name added in one place only leaves
             ' the lists out of step.
             Return "TaxYear,TaxYearDesc,StartDate,EndDate,InsUser,InsDate,UpdUser,UpdDate"
         End Get
@@ -155,7 +155,7 @@ Public Class TaxYearBO
     Public Overrides ReadOnly Property PrimaryKeyFields() As String()
         Get
             ' The shared array is returned as is, not as a copy.
-            Return ReadOnlyPrimaryKeyFields
+            Return mPrimaryKeyFields
         End Get
     End Property
 
@@ -235,19 +235,19 @@ Public Class TaxYearBO
 
 #Region " Dictionaries "
 
-    Private Shared ReadOnlyAllFields As List(Of String)
-    Private Shared ReadOnlyFieldDbTypes As System.Collections.Generic.Dictionary(Of String, System.Data.DbType)
-    Private Shared ReadOnlyFieldEnums As BusinessLayerFieldEnumDictionary
-    Private Shared ReadOnlyFieldLengths As System.Collections.Generic.Dictionary(Of String, Integer)
-    Private Shared ReadOnlyFieldNativeDbTypes As System.Collections.Generic.Dictionary(Of String, Integer)
-    Private Shared ReadOnlyFieldPermissionKeys As System.Collections.Generic.Dictionary(Of String, String)
+    Private Shared mAllFields As List(Of String)
+    Private Shared mFieldDbTypes As System.Collections.Generic.Dictionary(Of String, System.Data.DbType)
+    Private Shared mFieldEnums As BusinessLayerFieldEnumDictionary
+    Private Shared mFieldLengths As System.Collections.Generic.Dictionary(Of String, Integer)
+    Private Shared mFieldNativeDbTypes As System.Collections.Generic.Dictionary(Of String, Integer)
+    Private Shared mFieldPermissionKeys As System.Collections.Generic.Dictionary(Of String, String)
 
     ''' <summary>
     ''' Gets the full list of all of the fields.
     ''' </summary>
     Public Overrides ReadOnly Property AllFieldsList() As List(Of String)
         Get
-            Return ReadOnlyAllFields
+            Return mAllFields
         End Get
     End Property
 
@@ -256,7 +256,7 @@ Public Class TaxYearBO
     ''' </summary>
     Public Overrides ReadOnly Property FieldDbTypes() As System.Collections.Generic.Dictionary(Of String, System.Data.DbType)
         Get
-            Return ReadOnlyFieldDbTypes
+            Return mFieldDbTypes
         End Get
     End Property
 
@@ -265,7 +265,7 @@ Public Class TaxYearBO
     ''' </summary>
     Public Overrides ReadOnly Property FieldEnums() As BusinessLayerFieldEnumDictionary
         Get
-            Return ReadOnlyFieldEnums
+            Return mFieldEnums
         End Get
     End Property
 
@@ -274,7 +274,7 @@ Public Class TaxYearBO
     ''' </summary>
     Public Overrides ReadOnly Property FieldLengths() As System.Collections.Generic.Dictionary(Of String, Integer)
         Get
-            Return ReadOnlyFieldLengths
+            Return mFieldLengths
         End Get
     End Property
 
@@ -283,7 +283,7 @@ Public Class TaxYearBO
     ''' </summary>
     Public Overrides ReadOnly Property FieldNativeDbTypes() As System.Collections.Generic.Dictionary(Of String, Integer)
         Get
-            Return ReadOnlyFieldNativeDbTypes
+            Return mFieldNativeDbTypes
         End Get
     End Property
 
@@ -292,7 +292,7 @@ Public Class TaxYearBO
     ''' </summary>
     Public Overrides ReadOnly Property FieldPermissionKeys() As System.Collections.Generic.Dictionary(Of String, String)
         Get
-            Return ReadOnlyFieldPermissionKeys
+            Return mFieldPermissionKeys
         End Get
     End Property
 #End Region
@@ -553,7 +553,7 @@ Public Class TaxYearBO
 
 #Region " Descriptors "
 
-    Private Shared mHasCustomDescriptors As Boolean = False
+    Private Shared mCustomDescriptorsEvaluated As Boolean = False
 
     ''' <remarks>
     ''' This is just a flag to notify the system that the custom descriptors have already been evaluated.
@@ -563,9 +563,9 @@ Public Class TaxYearBO
             ' This reads and sets the flag in one step. The first call in the process returns
             ' False and every later call returns True. The flag is Shared, so this holds across
             ' all instances, not per object.
-            Dim r As Boolean = mHasCustomDescriptors
-            mHasCustomDescriptors = True
-            Return r
+            Dim evaluated As Boolean = mCustomDescriptorsEvaluated
+            mCustomDescriptorsEvaluated = True
+            Return evaluated
         End Get
     End Property
 
@@ -600,66 +600,66 @@ Public Class TaxYearBO
         mDescriptors.Add("UpdDate", New FieldDescriptor(TaxYearBOFieldNames.UpdDate, GetType(DateTime)))
 
         ' The capacity of 8 matches the eight table columns.
-        ReadOnlyAllFields = New List(Of String)(8)
-        ReadOnlyAllFields.Add("TaxYear")
-        ReadOnlyAllFields.Add("TaxYearDesc")
-        ReadOnlyAllFields.Add("StartDate")
-        ReadOnlyAllFields.Add("EndDate")
-        ReadOnlyAllFields.Add("InsUser")
-        ReadOnlyAllFields.Add("InsDate")
-        ReadOnlyAllFields.Add("UpdUser")
-        ReadOnlyAllFields.Add("UpdDate")
+        mAllFields = New List(Of String)(8)
+        mAllFields.Add("TaxYear")
+        mAllFields.Add("TaxYearDesc")
+        mAllFields.Add("StartDate")
+        mAllFields.Add("EndDate")
+        mAllFields.Add("InsUser")
+        mAllFields.Add("InsDate")
+        mAllFields.Add("UpdUser")
+        mAllFields.Add("UpdDate")
 
-        ReadOnlyFieldDbTypes = New System.Collections.Generic.Dictionary(Of String, System.Data.DbType)(8)
-        ReadOnlyFieldDbTypes.Add("TaxYear", System.Data.DbType.Int16)
-        ReadOnlyFieldDbTypes.Add("TaxYearDesc", System.Data.DbType.String)
-        ReadOnlyFieldDbTypes.Add("StartDate", System.Data.DbType.DateTime)
-        ReadOnlyFieldDbTypes.Add("EndDate", System.Data.DbType.DateTime)
-        ReadOnlyFieldDbTypes.Add("InsUser", System.Data.DbType.String)
-        ReadOnlyFieldDbTypes.Add("InsDate", System.Data.DbType.DateTime)
-        ReadOnlyFieldDbTypes.Add("UpdUser", System.Data.DbType.String)
-        ReadOnlyFieldDbTypes.Add("UpdDate", System.Data.DbType.DateTime)
+        mFieldDbTypes = New System.Collections.Generic.Dictionary(Of String, System.Data.DbType)(8)
+        mFieldDbTypes.Add("TaxYear", System.Data.DbType.Int16)
+        mFieldDbTypes.Add("TaxYearDesc", System.Data.DbType.String)
+        mFieldDbTypes.Add("StartDate", System.Data.DbType.DateTime)
+        mFieldDbTypes.Add("EndDate", System.Data.DbType.DateTime)
+        mFieldDbTypes.Add("InsUser", System.Data.DbType.String)
+        mFieldDbTypes.Add("InsDate", System.Data.DbType.DateTime)
+        mFieldDbTypes.Add("UpdUser", System.Data.DbType.String)
+        mFieldDbTypes.Add("UpdDate", System.Data.DbType.DateTime)
 
         ' This map has nine entries, one more than the others, because CUSTOM_FIELD is included.
         ' CUSTOM_FIELD has no column, no descriptor and no property, and the descriptor's GetValue
         ' and SetValue throw for it.
-        ReadOnlyFieldEnums = New BusinessLayerFieldEnumDictionary(9)
-        ReadOnlyFieldEnums.Add("TaxYear", TaxYearBOFieldNames.TaxYear)
-        ReadOnlyFieldEnums.Add("TaxYearDesc", TaxYearBOFieldNames.TaxYearDesc)
-        ReadOnlyFieldEnums.Add("StartDate", TaxYearBOFieldNames.StartDate)
-        ReadOnlyFieldEnums.Add("EndDate", TaxYearBOFieldNames.EndDate)
-        ReadOnlyFieldEnums.Add("InsUser", TaxYearBOFieldNames.InsUser)
-        ReadOnlyFieldEnums.Add("InsDate", TaxYearBOFieldNames.InsDate)
-        ReadOnlyFieldEnums.Add("UpdUser", TaxYearBOFieldNames.UpdUser)
-        ReadOnlyFieldEnums.Add("UpdDate", TaxYearBOFieldNames.UpdDate)
-        ReadOnlyFieldEnums.Add("CUSTOM_FIELD", TaxYearBOFieldNames.CUSTOM_FIELD)
+        mFieldEnums = New BusinessLayerFieldEnumDictionary(9)
+        mFieldEnums.Add("TaxYear", TaxYearBOFieldNames.TaxYear)
+        mFieldEnums.Add("TaxYearDesc", TaxYearBOFieldNames.TaxYearDesc)
+        mFieldEnums.Add("StartDate", TaxYearBOFieldNames.StartDate)
+        mFieldEnums.Add("EndDate", TaxYearBOFieldNames.EndDate)
+        mFieldEnums.Add("InsUser", TaxYearBOFieldNames.InsUser)
+        mFieldEnums.Add("InsDate", TaxYearBOFieldNames.InsDate)
+        mFieldEnums.Add("UpdUser", TaxYearBOFieldNames.UpdUser)
+        mFieldEnums.Add("UpdDate", TaxYearBOFieldNames.UpdDate)
+        mFieldEnums.Add("CUSTOM_FIELD", TaxYearBOFieldNames.CUSTOM_FIELD)
 
         ' Only the text columns carry a length: 50 for TaxYearDesc and 20 for each user column.
         ' Every non-text column is given 0.
-        ReadOnlyFieldLengths = New System.Collections.Generic.Dictionary(Of String, Integer)(8)
-        ReadOnlyFieldLengths.Add("TaxYear", 0)
-        ReadOnlyFieldLengths.Add("TaxYearDesc", 50)
-        ReadOnlyFieldLengths.Add("StartDate", 0)
-        ReadOnlyFieldLengths.Add("EndDate", 0)
-        ReadOnlyFieldLengths.Add("InsUser", 20)
-        ReadOnlyFieldLengths.Add("InsDate", 0)
-        ReadOnlyFieldLengths.Add("UpdUser", 20)
-        ReadOnlyFieldLengths.Add("UpdDate", 0)
+        mFieldLengths = New System.Collections.Generic.Dictionary(Of String, Integer)(8)
+        mFieldLengths.Add("TaxYear", 0)
+        mFieldLengths.Add("TaxYearDesc", 50)
+        mFieldLengths.Add("StartDate", 0)
+        mFieldLengths.Add("EndDate", 0)
+        mFieldLengths.Add("InsUser", 20)
+        mFieldLengths.Add("InsDate", 0)
+        mFieldLengths.Add("UpdUser", 20)
+        mFieldLengths.Add("UpdDate", 0)
 
         ' Each column of the same .NET type is given the same code here: every DateTime column
         ' shares one value and every String column shares another.
-        ReadOnlyFieldNativeDbTypes = New System.Collections.Generic.Dictionary(Of String, Integer)(8)
-        ReadOnlyFieldNativeDbTypes.Add("TaxYear", 2)
-        ReadOnlyFieldNativeDbTypes.Add("TaxYearDesc", 203)
-        ReadOnlyFieldNativeDbTypes.Add("StartDate", 7)
-        ReadOnlyFieldNativeDbTypes.Add("EndDate", 7)
-        ReadOnlyFieldNativeDbTypes.Add("InsUser", 203)
-        ReadOnlyFieldNativeDbTypes.Add("InsDate", 7)
-        ReadOnlyFieldNativeDbTypes.Add("UpdUser", 203)
-        ReadOnlyFieldNativeDbTypes.Add("UpdDate", 7)
+        mFieldNativeDbTypes = New System.Collections.Generic.Dictionary(Of String, Integer)(8)
+        mFieldNativeDbTypes.Add("TaxYear", 2)
+        mFieldNativeDbTypes.Add("TaxYearDesc", 203)
+        mFieldNativeDbTypes.Add("StartDate", 7)
+        mFieldNativeDbTypes.Add("EndDate", 7)
+        mFieldNativeDbTypes.Add("InsUser", 203)
+        mFieldNativeDbTypes.Add("InsDate", 7)
+        mFieldNativeDbTypes.Add("UpdUser", 203)
+        mFieldNativeDbTypes.Add("UpdDate", 7)
 
         ' This dictionary is created but stays empty, so no field name has a permission key in it.
-        ReadOnlyFieldPermissionKeys = New System.Collections.Generic.Dictionary(Of String, String)(8)
+        mFieldPermissionKeys = New System.Collections.Generic.Dictionary(Of String, String)(8)
     End Sub
 
     ''' <summary>

@@ -7,7 +7,7 @@ Partial Public Class TransactionBO
    Inherits BusinessLayer
 
    Private Shared _customDescriptorsEvaluated As Boolean
-   Private _isSettingDefaultValues As Boolean
+   Private _isHandlingFieldChange As Boolean
 
 #Region "Validation"
 
@@ -73,7 +73,7 @@ Partial Public Class TransactionBO
       Return Common.NullSafeDouble(amount, 0) * Common.NullSafeDouble(rate, 0) / 100
    End Function
 
-   Private Function GetTaxExclusiveAmount(ByVal taxAmount As Double?, ByVal rate As Double?) As Double
+   Private Function GetTaxInclusiveAmount(ByVal taxAmount As Double?, ByVal rate As Double?) As Double
       Dim retval As Double
       If rate > 0 Then
          ' This is the inverse of CalculateTax and yields the tax-inclusive gross. For example,
@@ -90,7 +90,7 @@ Partial Public Class TransactionBO
 
    Public Sub FillByTypeIncludingSelection(Optional ByVal recordType As FenlaBexTransactionTypes = FenlaBexTransactionTypes.All, Optional ByVal sort As String = "")
       Dim tmpSQL As String = ""
-      Dim rtype As String = ""
+      Dim recordTypeFilter As String = ""
       Dim selectionClause As String = BusinessSettings.TransactionSelectionClause
 
       If sort.Length > 0 Then
@@ -105,22 +105,22 @@ Partial Public Class TransactionBO
 
          Select Case recordType
             Case FenlaBexTransactionTypes.Expense
-               rtype = Common.dquote(BusinessSettings.RecordCodeExpense)
+               recordTypeFilter = Common.dquote(BusinessSettings.RecordCodeExpense)
             Case FenlaBexTransactionTypes.Income
-               rtype = Common.dquote(BusinessSettings.RecordCodeIncome)
+               recordTypeFilter = Common.dquote(BusinessSettings.RecordCodeIncome)
             Case FenlaBexTransactionTypes.UnpaidInvoice
-               rtype = Common.dquote(BusinessSettings.RecordCodeIncomePending)
+               recordTypeFilter = Common.dquote(BusinessSettings.RecordCodeIncomePending)
          End Select
 
-         rtype = " " & TransactionBOFieldNames.RecordType.ToString & " = " & rtype
+         recordTypeFilter = " " & TransactionBOFieldNames.RecordType.ToString & " = " & recordTypeFilter
       Else
          ' Always true, so All gives every type.
-         rtype = " 1 = 1"
+         recordTypeFilter = " 1 = 1"
       End If
 
       ' For a given type, this returns rows of that type plus every row whose parent is of that
       ' type, whatever the child's own RecordType.
-      tmpSQL &= "where (" & rtype & " or " & TransactionBOFieldNames.ParentId.ToString & " in (select distinct " & TransactionBOFieldNames.TransactionID.ToString & " from " & Me.MemberTableName & " where " & rtype & "))"
+      tmpSQL &= "where (" & recordTypeFilter & " or " & TransactionBOFieldNames.ParentId.ToString & " in (select distinct " & TransactionBOFieldNames.TransactionID.ToString & " from " & Me.MemberTableName & " where " & recordTypeFilter & "))"
 
       ' The selection clause is appended right after the closing parenthesis, so it must start
       ' with a space and its own joining keyword.
@@ -139,21 +139,21 @@ Partial Public Class TransactionBO
       ' An aggregate with no GROUP BY returns one row. When nothing matches, that row's
       ' TransactionDate is null.
       Dim tmpSQL As String = "select max(" & TransactionBOFieldNames.TransactionDate.ToString & ") as TransactionDate from TransactionBO "
-      Dim rectype As String = "where "
+      Dim criteria As String = "where "
 
       Select Case recordType
          Case FenlaBexTransactionTypes.Expense
-            rectype &= TransactionBOFieldNames.RecordType.ToString & " = " & Common.dquote(BusinessSettings.RecordCodeExpense)
+            criteria &= TransactionBOFieldNames.RecordType.ToString & " = " & Common.dquote(BusinessSettings.RecordCodeExpense)
          Case FenlaBexTransactionTypes.Income
-            rectype &= TransactionBOFieldNames.RecordType.ToString & " = " & Common.dquote(BusinessSettings.RecordCodeIncome)
+            criteria &= TransactionBOFieldNames.RecordType.ToString & " = " & Common.dquote(BusinessSettings.RecordCodeIncome)
          Case FenlaBexTransactionTypes.UnpaidInvoice
-            rectype &= TransactionBOFieldNames.RecordType.ToString & " = " & Common.dquote(BusinessSettings.RecordCodeIncomePending)
+            criteria &= TransactionBOFieldNames.RecordType.ToString & " = " & Common.dquote(BusinessSettings.RecordCodeIncomePending)
          Case Else
             ' A comparison with null is never true, so no source rows qualify.
-            rectype &= " TransactionDate > null" 'force empty dataset.
+            criteria &= " TransactionDate > null" 'force empty dataset.
       End Select
 
-      tmpSQL &= rectype
+      tmpSQL &= criteria
       Me.FillDataTable(tmpSQL)
    End Sub
 
@@ -276,8 +276,8 @@ Partial Public Class TransactionBO
       Dim recalcTax As Boolean = False
       ' Assigning fields below raises FieldPropertyChanged again. While the flag is set, those
       ' nested raises are ignored, so one user edit is processed once.
-      If Not _isSettingDefaultValues Then
-         _isSettingDefaultValues = True
+      If Not _isHandlingFieldChange Then
+         _isHandlingFieldChange = True
          Select Case e.FieldChanged
             Case TransactionBOFieldNames.AccountCode
 
@@ -314,7 +314,7 @@ Partial Public Class TransactionBO
                      If _accountCodes.SeekToPrimaryKey(keys) Then
                         ' The guard is cleared on purpose before the assignment, so the new
                         ' BusinessPercent is handled again and triggers the tax split.
-                        _isSettingDefaultValues = False
+                        _isHandlingFieldChange = False
                         Me.BusinessPercent = _accountCodes.DefaultBusinessPercent
                      End If
 
@@ -331,7 +331,7 @@ Partial Public Class TransactionBO
                If _taxCodes.SeekToPrimaryKey(Me.TaxCode) Then
                   ' The guard is cleared so the new TaxPercent is handled again and
                   ' recalculates TaxAmt and the split.
-                  _isSettingDefaultValues = False
+                  _isHandlingFieldChange = False
                   Me.TaxPercent = _taxCodes.TaxPercent
                End If
 
@@ -347,7 +347,7 @@ Partial Public Class TransactionBO
                If Common.NullSafeDouble(Me.TaxPercent, 0) > 0 Then
                   ' Entering a tax amount back-fills GrossAmt from the rate. When the rate is
                   ' zero or Nothing, TaxPercent is forced to 0.
-                  Me.GrossAmt = GetTaxExclusiveAmount(Me.TaxAmt, Me.TaxPercent)
+                  Me.GrossAmt = GetTaxInclusiveAmount(Me.TaxAmt, Me.TaxPercent)
                Else
                   CurrentRow.Item("TaxPercent") = 0
                End If
@@ -364,8 +364,7 @@ Partial Public Class TransactionBO
          End Select
 
          If recalcTax Then
-            ' txPercent holds GrossAmt, not a percentage.
-            Dim txPercent As Double = Common.NullSafeDouble(Me.GrossAmt, 0)
+            Dim grossAmount As Double = Common.NullSafeDouble(Me.GrossAmt, 0)
             Dim rate As Double = Common.NullSafeDouble(Me.TaxPercent, 0)
             Dim businessPrc As Double = Common.NullSafeDouble(Me.BusinessPercent, 0)
             ' Income rows always count as fully business, whatever BusinessPercent holds.
@@ -383,8 +382,8 @@ Partial Public Class TransactionBO
             ' Worked example: gross 110, rate 10, business 50 percent, and TaxAmt 10 from
             ' CalculateTax. Business share = 55.00, private share = 55, business tax = 5.00,
             ' private tax = 10 - 5 = 5, NetAmtBusiness = 50, NetAmtPrivate = 50 and NetAmt = 100.
-            txBusiness = CalculateBusinessAmount(txPercent, businessPrc)
-            txPrivate = txPercent - txBusiness
+            txBusiness = CalculateBusinessAmount(grossAmount, businessPrc)
+            txPrivate = grossAmount - txBusiness
 
             txBusinessTax = CalculateTax(txBusiness, rate)
             txPrivateTax = txTaxAmt - txBusinessTax
@@ -395,11 +394,11 @@ Partial Public Class TransactionBO
             CurrentRow.Item("TaxAmtPrivate") = txPrivateTax
             CurrentRow.Item("NetAmtBusiness") = (txBusiness - txBusinessTax)
             CurrentRow.Item("NetAmtPrivate") = (txPrivate - txPrivateTax)
-            CurrentRow.Item("NetAmt") = txPercent - txTaxAmt
+            CurrentRow.Item("NetAmt") = grossAmount - txTaxAmt
 
          End If
 
-         _isSettingDefaultValues = False
+         _isHandlingFieldChange = False
       End If
    End Sub
 

@@ -94,32 +94,32 @@ Partial Public Class TransactionBO
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Sub InitClass()
 
-      Dim TransactionIDControl As RequiredField = New RequiredField
-      Dim AccountGroupControl As RequiredField = New RequiredField
-      Dim TransactionDateControl As RequiredField = New RequiredField
-      Dim AccountCodeControl As RequiredField = New RequiredField
+      Dim TransactionIDRequired As RequiredField = New RequiredField
+      Dim AccountGroupRequired As RequiredField = New RequiredField
+      Dim TransactionDateRequired As RequiredField = New RequiredField
+      Dim AccountCodeRequired As RequiredField = New RequiredField
          
-      Dim RecordTypeControl As RequiredField = New RequiredField
+      Dim RecordTypeRequired As RequiredField = New RequiredField
       
-      TransactionIDControl.FieldName = "TransactionID"
+      TransactionIDRequired.FieldName = "TransactionID"
       
-      TransactionIDControl.FieldType = SqlDbType.Text
-      AccountGroupControl.FieldName = "AccountGroup"
+      TransactionIDRequired.FieldType = SqlDbType.Text
+      AccountGroupRequired.FieldName = "AccountGroup"
       
-      AccountGroupControl.FieldType = SqlDbType.Text
-      TransactionDateControl.FieldName = "TransactionDate"
+      AccountGroupRequired.FieldType = SqlDbType.Text
+      TransactionDateRequired.FieldName = "TransactionDate"
       
-      TransactionDateControl.FieldType = SqlDbType.Variant
-      AccountCodeControl.FieldName = "AccountCode"
+      TransactionDateRequired.FieldType = SqlDbType.Variant
+      AccountCodeRequired.FieldName = "AccountCode"
       
-      AccountCodeControl.FieldType = SqlDbType.Variant
-      RecordTypeControl.FieldName = "RecordType"
+      AccountCodeRequired.FieldType = SqlDbType.Variant
+      RecordTypeRequired.FieldName = "RecordType"
       
-      RecordTypeControl.FieldType = SqlDbType.Text
+      RecordTypeRequired.FieldType = SqlDbType.Text
       
        ' Only the controls in this array are checked. A control created above but left out of the
        ' array has no effect, and columns absent here, such as ParentId, may stay null.
-       Me.RequiredFields.AddRange(New RequiredField() {TransactionIDControl, AccountGroupControl, TransactionDateControl, AccountCodeControl, RecordTypeControl})
+       Me.RequiredFields.AddRange(New RequiredField() {TransactionIDRequired, AccountGroupRequired, TransactionDateRequired, AccountCodeRequired, RecordTypeRequired})
          
     End Sub
 

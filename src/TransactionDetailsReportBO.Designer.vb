@@ -170,13 +170,13 @@ End Class ' End Class Definition
 
     Public Overrides ReadOnly Property TableSchema() As String
         Get
-            Return Schema_TRANSACTION
+            Return TABLE_SCHEMA
         End Get
     End Property
 
     Public Overrides ReadOnly Property Database() As String
         Get
-            Return Schema_CHECKBOOK
+            Return DATABASE_NAME
         End Get
     End Property
 
@@ -282,8 +282,8 @@ End Class ' End Class Definition
 
 #Region "Field Attributes"
 
-    Private Const Schema_TRANSACTION As String = "dbo"
-    Private Const Schema_CHECKBOOK As String = "FenlaBex"
+    Private Const TABLE_SCHEMA As String = "dbo"
+    Private Const DATABASE_NAME As String = "FenlaBex"
     Private Shared mPrimaryKeyFields As String()
     Private Shared mAllFieldsList As List(Of String)
     Private Shared mFieldDbTypes As Dictionary(Of String, System.Data.DbType)

@@ -334,10 +334,10 @@ Public Class TransactionSearchBO
             ' m_CustomDescriptorsEvaluated is Shared. Only the first read in the whole
             ' process, from any instance, returns False. Every later read returns True, even
             ' from an object created afterwards.
-            Dim FirstTime As Boolean
-            FirstTime = m_CustomDescriptorsEvaluated
+            Dim evaluated As Boolean
+            evaluated = m_CustomDescriptorsEvaluated
             m_CustomDescriptorsEvaluated = True
-            Return FirstTime
+            Return evaluated
         End Get
     End Property
 
